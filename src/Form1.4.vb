@@ -314,8 +314,8 @@ Partial Public Class Form1
                 End If
                 ' The third argument overwrites an existing file of the same name. The user has
                 ' already confirmed this above.
-                My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, myHolderPath & "\Data\oto\" & OpenFileDialog1.SafeFileName, True)
-                MessageBox.Show("音声ファイルをインポートしました。" & vbCrLf & myHolderPath & "\Data\oto\" & OpenFileDialog1.SafeFileName)
+                My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, myHolderPath & "\data\oto\" & OpenFileDialog1.SafeFileName, True)
+                MessageBox.Show("音声ファイルをインポートしました。" & vbCrLf & myHolderPath & "\data\oto\" & OpenFileDialog1.SafeFileName)
 
             End If
 
@@ -442,7 +442,7 @@ Partial Public Class Form1
         End If
 
         Dim sprFile As System.IO.FileInfo =
-              New System.IO.FileInfo(myHolderPath & "\data\tmp\testonsei\test.wav")
+              New System.IO.FileInfo(myHolderPath & "\data\tmp\testonsei\TEST.wav")
 
         Dim size As Long = sprFile.Length()
 

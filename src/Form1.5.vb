@@ -189,7 +189,7 @@ Partial Public Class Form1
                 sinDatas(0, UBound(sinDatas, 2)) = CStr(items(0))
                 sinDatas(1, UBound(sinDatas, 2)) = CStr(items(1))
                 sinDatas(2, UBound(sinDatas, 2)) = CStr(items(2))
-                items(3) = items(3).Replace("cox", ",")   'sample追加
+                items(3) = items(3).Replace("xcox", ",")   'sample追加
                 sinDatas(3, UBound(sinDatas, 2)) = CStr(items(3))
                 sinDatas(4, UBound(sinDatas, 2)) = CStr(items(4))
                 sinDatas(5, UBound(sinDatas, 2)) = CStr(items(5))
@@ -658,6 +658,7 @@ Partial Public Class Form1
     ''' other one. A pair outside the six listed leaves sapi_Rate unchanged.
     ''' </summary>
     Private Sub s_sapi_wavrate()
+        Module1.sampleRate = SampleRate 'System.Speech の WAV 出力が読む
         If bitRate = 16 Then
             Select Case SampleRate
                 Case 22050

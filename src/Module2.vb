@@ -6,10 +6,10 @@ Module Module2
     Public h_Naka As Boolean = False
 
 
-    Private Declare Function mciSendString Lib "winmm.dll" _
+    Friend Declare Function mciSendString Lib "winmm.dll" _
     Alias "mciSendStringA" _
-    (<MarshalAs(UnmanagedType.VBByRefStr)> ByVal lpstrCommand As String, _
-    <MarshalAs(UnmanagedType.VBByRefStr)> ByVal lpstrReturnString As String, _
+    (<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpstrCommand As String, _
+    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpstrReturnString As String, _
     ByVal uReturnLength As Integer, ByVal hwndCallback As Integer) As Integer
 
     Public oto_nagasa As Single = 0
