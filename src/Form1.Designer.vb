@@ -462,8 +462,6 @@ Partial Class Form1
         Me.TabPage4.Controls.Add(Me.Label51)
         Me.TabPage4.Controls.Add(Me.GroupBox14)
         Me.TabPage4.Controls.Add(Me.GroupBox12)
-        Me.TabPage4.Controls.Add(Me.Label17)
-        Me.TabPage4.Controls.Add(Me.Label19)
         Me.TabPage4.Controls.Add(Me.Button2)
         Me.TabPage4.Controls.Add(Me.Button17)
         Me.TabPage4.Controls.Add(Me.Button23)
@@ -689,7 +687,7 @@ Partial Class Form1
         '
         Me.Label17.Visible = False
         Me.Label17.BackColor = System.Drawing.Color.HotPink
-        Me.Label17.Location = New System.Drawing.Point(250, 218)
+        Me.Label17.Location = New System.Drawing.Point(970, 615)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(40, 12)
         Me.Label17.Text = ""
@@ -697,7 +695,7 @@ Partial Class Form1
         'Label19
         '
         Me.Label19.Visible = False
-        Me.Label19.Location = New System.Drawing.Point(290, 218)
+        Me.Label19.Location = New System.Drawing.Point(920, 615)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(50, 12)
         Me.Label19.Text = "修正中"
@@ -1419,6 +1417,8 @@ Partial Class Form1
         Me.Controls.Add(Me.PictureBox3)
         Me.Controls.Add(Me.GroupBox21)
         Me.Controls.Add(Me.Button9)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label19)
         Me.Controls.Add(Me.Button7)
         Me.Controls.Add(Me.Button24)
         Me.Controls.Add(Me.Button14)

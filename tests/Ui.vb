@@ -7,8 +7,11 @@ Public Module Ui
     Private uiThread As Thread
     Private invoker As Control
     Private ReadOnly started As New ManualResetEvent(False)
-    ''' <summary>次に出るメッセージボックスで押すボタン（"Yes" "No" "OK" "Cancel"）か、ファイルダイアログに入れるパス（"" は取消）。</summary>
+    ''' <summary>次に出るメッセージボックスで押すボタン（"Yes" "No" "OK" "Cancel"）。ないときは OK か Yes。</summary>
     Public ReadOnly Answers As New Queue(Of String)
+    ''' <summary>次に出るファイルダイアログに入れるパス。ないときは取消。</summary>
+    Public ReadOnly Files As New Queue(Of String)
+    Private pending As Boolean
     ''' <summary>出たメッセージボックスの文。</summary>
     Public ReadOnly Shown As New List(Of String)
 
@@ -22,6 +25,7 @@ Public Module Ui
         Dim err As Exception = Nothing
         invoker.Invoke(Sub()
                            Answers.Clear()
+                           Files.Clear()
                            Shown.Clear()
                            Try
                                body()
@@ -46,6 +50,7 @@ Public Module Ui
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)
+        If pending Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.IsDisposed OrElse Not f.Visible Then Continue For
             Dim buttons As Button() = f.Controls.OfType(Of Button).ToArray()
@@ -58,7 +63,7 @@ Public Module Ui
                     want = If(buttons.Any(Function(b) b.Text = "OK"), "OK", "Yes")
                 End If
             ElseIf f.GetType().Name = "DialogForm" Then
-                Dim path As String = If(Answers.Count > 0, Answers.Dequeue(), "")
+                Dim path As String = If(Files.Count > 0, Files.Dequeue(), "")
                 want = "Cancel"
                 If path <> "" Then
                     f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
@@ -67,7 +72,14 @@ Public Module Ui
             Else
                 Continue For
             End If
-            buttons.First(Function(b) b.Text = want).PerformClick()
+            ' 押すのはタイマーの外で（押した先で次のダイアログが出ても答えられるように）
+            Dim target As Button = buttons.First(Function(b) b.Text = want)
+            pending = True
+            invoker.BeginInvoke(Sub()
+                                    pending = False
+                                    target.PerformClick()
+                                End Sub)
+            Return
         Next
     End Sub
 
@@ -114,5 +126,50 @@ Public Module Ui
 
     Public Sub Key(code As Keys)
         Raise(F, "OnKeyDown", New KeyEventArgs(code))
+    End Sub
+End Module
+
+' 動画を使うテストの下ごしらえ
+Public Module Work
+    ''' <summary>6 秒の小さな試験用動画（音あり）を ffmpeg で作る。</summary>
+    Public Function TestVideo(Optional seconds As Integer = 6) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "nareter_test" & seconds & ".mp4")
+        If Not IO.File.Exists(path) Then
+            Dim p As Process = Process.Start(New ProcessStartInfo("ffmpeg", String.Format(
+                "-loglevel error -y -f lavfi -i color=c=gray:s=160x90:r=5:d={0} -f lavfi -i sine=frequency=300:duration={0} -c:v libx264 -pix_fmt yuv420p -c:a aac -shortest ""{1}""", seconds, path)) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End If
+        Return path
+    End Function
+
+    ''' <summary>新規作成で動画を読み込み、長さが出るまで待つ。</summary>
+    Public Sub NewProject(Optional seconds As Integer = 6)
+        Dim f = Ui.F
+        Ui.WaitFor(Function() f.AxWindowsMediaPlayer1.playState <> WMPLib.WMPPlayState.wmppsPlaying, 15)
+        f.TextBox11.Text = ""
+        f.Label4.Text = ""
+        Ui.Files.Enqueue(TestVideo(seconds))
+        f.新規作成ToolStripMenuItem.PerformClick()
+        Assert.True(Ui.WaitFor(Function() f.Label4.Text = CStr(seconds), 15))
+    End Sub
+
+    ''' <summary>表の行を直接並べて一覧を作り直す（開始,長さ,区分,文,速度,音量,エンジン,話者）。</summary>
+    Public Sub Rows(ParamArray lines As String())
+        Dim f = Ui.F
+        ' 修正中の状態を解く
+        f.Label17.Visible = False
+        f.Label17.Text = ""
+        f.Button1.Enabled = True
+        f.Button2.Enabled = True
+        f.Button14.Enabled = True
+        Ui.SetPriv("Gyoselected", "")
+        ReDim f.sinDatas(10, lines.Length)
+        For i As Integer = 1 To lines.Length
+            Dim items() As String = lines(i - 1).Split(","c)
+            For j As Integer = 0 To items.Length - 1
+                f.sinDatas(j, i) = items(j)
+            Next
+        Next
+        f.s_filetolist()
     End Sub
 End Module
