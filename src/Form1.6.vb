@@ -188,13 +188,13 @@ Partial Public Class Form1
         Next
 
         If CheckBox3.Checked = True Then
-            Process.Start("EXPLORER.EXE", code0StrParent) 'Open the folder in an Explorer window
+            Process.Start("EXPLORER.EXE", """" & code0StrParent & """") 'Open the folder in an Explorer window
 
             'Threading suspends the thread, 1500 is a millisecond, this gives the explorer time to open before we again check for existing windows
             System.Threading.Thread.Sleep(1500)
         End If
 
-        Process.Start("EXPLORER.EXE", code0Str) 'Open the folder in an Explorer window
+        Process.Start("EXPLORER.EXE", """" & code0Str & """") 'Open the folder in an Explorer window
 
         'Threading suspends the thread, 1500 is a millisecond, this gives the explorer time to open before we again check for existing windows
         System.Threading.Thread.Sleep(1500)
@@ -280,15 +280,16 @@ Partial Public Class Form1
 
                 Finally
                     ' Each item and the collection are released explicitly so the COM references
-                    ' to the shell windows are not held by the form.
-                    If Not obj Is Nothing Then
+                    ' to the shell windows are not held by the form. Only COM objects can be
+                    ' released; anything else (the shell stand-in off Windows) is left to the GC.
+                    If Not obj Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(obj) Then
                         System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
                         obj = Nothing
                     End If
                 End Try
             Next
         Finally
-            If Not objIE Is Nothing Then
+            If Not objIE Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(objIE) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(objIE)
                 objIE = Nothing
             End If

@@ -1024,7 +1024,6 @@ Partial Class Form1
         '
         'RadioButton18
         '
-        Me.RadioButton18.Checked = True
         Me.RadioButton18.Location = New System.Drawing.Point(5, 35)
         Me.RadioButton18.Name = "RadioButton18"
         Me.RadioButton18.Size = New System.Drawing.Size(80, 16)
@@ -1056,7 +1055,6 @@ Partial Class Form1
         '
         'RadioButton21
         '
-        Me.RadioButton21.Checked = True
         Me.RadioButton21.Location = New System.Drawing.Point(5, 55)
         Me.RadioButton21.Name = "RadioButton21"
         Me.RadioButton21.Size = New System.Drawing.Size(80, 16)

@@ -12,6 +12,8 @@ Public Module Ui
     ''' <summary>次に出るファイルダイアログに入れるパス。ないときは取消。</summary>
     Public ReadOnly Files As New Queue(Of String)
     Private pending As Boolean
+    ''' <summary>本体の他のフォームが開いたときに一度だけ呼ぶ（Form4 など）。</summary>
+    Public OnDialog As Action(Of Form)
     ''' <summary>出たメッセージボックスの文。</summary>
     Public ReadOnly Shown As New List(Of String)
 
@@ -27,6 +29,7 @@ Public Module Ui
                            Answers.Clear()
                            Files.Clear()
                            Shown.Clear()
+                           OnDialog = Nothing
                            Try
                                body()
                            Catch ex As Exception
@@ -38,8 +41,6 @@ Public Module Ui
 
     Private Sub UiLoop()
         Global.nareter.My.MySettings.Default.Reset()
-        Dim dir As String = IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location)
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
         invoker = New Control
         invoker.CreateControl()
         Dim tm As New Windows.Forms.Timer With {.Interval = 100}
@@ -69,6 +70,15 @@ Public Module Ui
                     f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                     want = If(buttons.Any(Function(b) b.Text = "Save"), "Save", "Open")
                 End If
+            ElseIf OnDialog IsNot Nothing AndAlso f.GetType().Assembly Is GetType(Global.nareter.Form1).Assembly AndAlso f.Modal Then
+                Dim handler As Action(Of Form) = OnDialog
+                OnDialog = Nothing
+                pending = True
+                invoker.BeginInvoke(Sub()
+                                        pending = False
+                                        handler(f)
+                                    End Sub)
+                Return
             Else
                 Continue For
             End If
@@ -115,7 +125,7 @@ Public Module Ui
 
     ''' <summary>コントロールの保護されたイベント発生メソッド（OnMouseDown, OnKeyDown など）を呼ぶ。</summary>
     Public Sub Raise(target As Control, method As String, args As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
     Public Sub Click(target As Control, x As Integer)

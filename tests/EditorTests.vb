@@ -1,0 +1,80 @@
+' 録音の動画への結合、ビデオエデタ利用（フォルダーを開いて並べる・閉じる・フォト）、外部の画面を開くボタン
+Public Class EditorTests
+
+    <Fact>
+    Public Sub MergesTheRecordingIntoTheVideo()
+        Ui.Run(Sub()
+                   Work.NewProject(4)
+                   Dim f = Ui.F
+                   f.TabControl1.SelectedIndex = 0
+                   f.CheckBox6.Checked = False
+                   f.TextBox11.Text = "merge_test"
+                   f.TextBox9.Text = "merge_test"
+                   Dim dir As String = f.myHolderPath & "/録音/merge_test"
+                   IO.Directory.CreateDirectory(dir)
+                   Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -y -f lavfi -i sine=duration=4 """ & dir & "/merge_test.wav""") With {.UseShellExecute = False}).WaitForExit()
+                   Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+                   IO.Directory.CreateDirectory(desktop)
+                   Dim output As String = desktop & "/Onsei_merge_test.mp4"
+                   IO.File.Delete(output)
+                   f.Button34.PerformClick()
+                   Assert.Contains("結合した動画をディスクトップへ出力しましたので確認ください。", Ui.Shown)
+                   Dim probe As New ProcessStartInfo("ffprobe", "-v error -show_entries stream=codec_type -of csv=p=0 """ & output & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+                   Dim p As Process = Process.Start(probe)
+                   Dim streams As String = p.StandardOutput.ReadToEnd()
+                   Assert.Contains("video", streams)
+                   Assert.Contains("audio", streams)
+                   Assert.True(f.Button34.Enabled)
+
+                   ' 二度目は出力済みとして止める
+                   f.Button34.PerformClick()
+                   Assert.Contains("同一動画が出力されています。移動または削除してから実施ください", Ui.Shown)
+                   IO.File.Delete(output)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VideoEditorModeArrangesAndClosesTheFoldersAndOpensPhotos()
+        Ui.Run(Sub()
+                   Work.NewProject(4)
+                   Dim f = Ui.F
+                   f.TabControl1.SelectedIndex = 0
+                   f.CheckBox6.Checked = True
+                   Assert.True(f.GroupBox1.Visible)
+                   Assert.False(f.Button34.Visible)
+                   f.TextBox9.Text = "editor_test"
+                   IO.Directory.CreateDirectory(f.myHolderPath & "/録音/editor_test")
+                   Dim list As String = IO.Path.Combine(IO.Path.GetTempPath(), "explorer_windows.txt")
+                   IO.File.Delete(list)
+                   f.CheckBox3.Checked = True
+                   f.Button32.PerformClick()
+                   Assert.Equal({IO.Path.GetDirectoryName(Work.TestVideo(4)), f.myHolderPath & "/録音/editor_test"}, IO.File.ReadAllLines(list))
+                   Assert.True(Ui.Priv("holder_open_Fl"))
+                   Assert.Equal({1000L, 1001L}, {CLng(Ui.Priv("holHWNG1")), CLng(Ui.Priv("holHWNG"))})
+                   Assert.Equal({100, 800}, {CInt(Ui.Priv("holX")), CInt(Ui.Priv("holW"))})
+                   f.Button32.PerformClick()
+                   Assert.Contains("ファイルは開いてます", Ui.Shown)
+
+                   f.Button15.PerformClick()
+                   Assert.False(Ui.Priv("holder_open_Fl"))
+
+                   ' フォト（ms-photos:）が開けば、開けなかった知らせは出ない
+                   f.Button33.PerformClick()
+                   Assert.DoesNotContain(Ui.Shown, Function(m) m.Contains("Photoアプリ"))
+                   f.WindowState = FormWindowState.Normal
+                   f.CheckBox6.Checked = False
+                   Assert.True(f.Button34.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MixerAndSoundSettingsLookForTheirWindowsProgramsQuietly()
+        Ui.Run(Sub()
+                   Dim f = Ui.F
+                   f.TabControl1.SelectedIndex = 0
+                   f.Button29.PerformClick()
+                   f.Button30.PerformClick()
+                   Assert.Empty(Ui.Shown)
+               End Sub)
+    End Sub
+End Class
