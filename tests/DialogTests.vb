@@ -61,11 +61,14 @@ Public Class DialogTests
                        Assert.Equal(UBound(f.yomi_Onsei, 2) + 1, t.ListView1.Items.Count)
                        Assert.Equal({"今日", "きょう"}, {t.ListView1.Items(0).Text, t.ListView1.Items(0).SubItems(1).Text})
 
-                       Clipboard.Clear()
+                       ' 文の中の語を選んで「漢字読み登録」: 語がクリップボード経由で Form7 に入る
                        f.TabControl2.SelectedIndex = 0
+                       f.TextBox1.Text = "読替試験です"
+                       f.TextBox1.Select(0, 4)
                        f.Button23.PerformClick()
                        Dim q = Global.nareter.My.MyProject.Forms.Form7
-                       q.TextBox1.Text = "読替試験"
+                       Assert.Equal("読替試験", q.TextBox1.Text)
+                       Assert.False(Clipboard.ContainsText())
                        q.TextBox2.Text = "よみかえしけん"
                        q.Button3.PerformClick()
                        Assert.True(q.IsDisposed)
