@@ -64,14 +64,14 @@ Namespace AxWMPLib
 
         Public ReadOnly Property playState As WMPLib.WMPPlayState
             Get
-                Update()
+                Advance()
                 Return _state
             End Get
         End Property
 
         Friend Property Position As Double
             Get
-                Update()
+                Advance()
                 Return _basePos + If(_clock.IsRunning, _clock.Elapsed.TotalSeconds * _speed, 0)
             End Get
             Set(value As Double)
@@ -97,7 +97,7 @@ Namespace AxWMPLib
         End Sub
 
         ' 時計を読み、終端に来ていれば終了（ループならやり直し）にする
-        Private Sub Update()
+        Private Sub Advance()
             If Not _clock.IsRunning Then Return
             Dim pos As Double = _basePos + _clock.Elapsed.TotalSeconds * _speed
             If pos >= _duration Then
