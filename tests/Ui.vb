@@ -40,7 +40,11 @@ Public Module Ui
     End Sub
 
     Private Sub UiLoop()
-        Global.nareter.My.MySettings.Default.Reset()
+        ' 設定は既定値から（Mono の Reset は前回保存した user.config の値を残すので、一つずつ戻す）
+        Dim settings = Global.nareter.My.MySettings.Default
+        For Each p As Configuration.SettingsProperty In settings.Properties
+            settings(p.Name) = ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
+        Next
         invoker = New Control
         invoker.CreateControl()
         Dim tm As New Windows.Forms.Timer With {.Interval = 100}
@@ -151,6 +155,11 @@ Public Module Work
         End If
         Return path
     End Function
+
+    ''' <summary>seconds 秒の単純な音を path に ffmpeg で書く。</summary>
+    Public Sub Tone(path As String, seconds As Integer)
+        Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -y -f lavfi -i sine=duration=" & seconds & " """ & path & """") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
 
     ''' <summary>新規作成で動画を読み込み、長さが出るまで待つ。</summary>
     Public Sub NewProject(Optional seconds As Integer = 6)
