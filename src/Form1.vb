@@ -146,8 +146,9 @@ Partial Public Class Form1
             Dim w_lines() As String = System.IO.File.ReadAllLines(myHolderPath & "\data\yomi.txt", System.Text.Encoding.GetEncoding("shift_jis")).Where(Function(l) l.Contains(",")).ToArray()
             ReDim yomi_Onsei(1, UBound(w_lines))
             For w_i As Integer = 0 To UBound(w_lines)
-                yomi_Onsei(0, w_i) = w_lines(w_i).Split(","c)(0)
-                yomi_Onsei(1, w_i) = w_lines(w_i).Split(","c)(1)
+                Dim w_pair() As String = w_lines(w_i).Split(","c)
+                yomi_Onsei(0, w_i) = w_pair(0)
+                yomi_Onsei(1, w_i) = w_pair(1)
             Next
         End If
 

@@ -12,7 +12,7 @@ Public Class EditorTests
                    f.TextBox9.Text = "merge_test"
                    Dim dir As String = f.myHolderPath & "/録音/merge_test"
                    IO.Directory.CreateDirectory(dir)
-                   Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -y -f lavfi -i sine=duration=4 """ & dir & "/merge_test.wav""") With {.UseShellExecute = False}).WaitForExit()
+                   Work.Tone(dir & "/merge_test.wav", 4)
                    Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
                    IO.Directory.CreateDirectory(desktop)
                    Dim output As String = desktop & "/Onsei_merge_test.mp4"

@@ -92,7 +92,7 @@ Public Class LineTests
         Ui.Run(Sub()
                    Dim f = Ui.F
                    Dim src As String = IO.Path.Combine(IO.Path.GetTempPath(), "beep_import.wav")
-                   Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -y -f lavfi -i sine=duration=2 """ & src & """") With {.UseShellExecute = False}).WaitForExit()
+                   Work.Tone(src, 2)
                    IO.File.Delete(f.myHolderPath & "/data/oto/beep_import.wav")
                    f.TabControl2.SelectedIndex = 1
                    Ui.Files.Enqueue(src)
