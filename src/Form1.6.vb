@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ComboBox3_TextChanged(sender As Object, e As EventArgs) Handles ComboBox3.TextChanged
+    Private Sub ComboBox3_TextChanged(sender As Object, e As EventArgs) Handles ComboBox3.TextChanged, ComboBox3.SelectedIndexChanged
         If startFlug = False Then
             Exit Sub
         End If
@@ -13,7 +13,7 @@ Partial Public Class Form1
         Label51.ForeColor = Color.Red
     End Sub
 
-    Private Sub ComboBox4_TextChanged(sender As Object, e As EventArgs) Handles ComboBox4.TextChanged
+    Private Sub ComboBox4_TextChanged(sender As Object, e As EventArgs) Handles ComboBox4.TextChanged, ComboBox4.SelectedIndexChanged
         If startFlug = False Then
             Exit Sub
         End If
@@ -23,7 +23,7 @@ Partial Public Class Form1
         Label51.ForeColor = Color.Red
     End Sub
 
-    Private Sub ComboBox5_TextChanged(sender As Object, e As EventArgs) Handles ComboBox5.TextChanged
+    Private Sub ComboBox5_TextChanged(sender As Object, e As EventArgs) Handles ComboBox5.TextChanged, ComboBox5.SelectedIndexChanged
         If startFlug = False Then
             Exit Sub
         End If
@@ -32,7 +32,7 @@ Partial Public Class Form1
         My.Settings.vol = myVolume
     End Sub
 
-    Private Sub ComboBox6_TextChanged(sender As Object, e As EventArgs) Handles ComboBox6.TextChanged
+    Private Sub ComboBox6_TextChanged(sender As Object, e As EventArgs) Handles ComboBox6.TextChanged, ComboBox6.SelectedIndexChanged
         If startFlug = False Then
             Exit Sub
         End If

@@ -377,6 +377,7 @@ Partial Class Form1
         '
         'ComboBox1
         '
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10"})
         Me.ComboBox1.Location = New System.Drawing.Point(920, 324)
         Me.ComboBox1.Name = "ComboBox1"
@@ -581,6 +582,7 @@ Partial Class Form1
         '
         'ComboBox3
         '
+        Me.ComboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox3.Items.AddRange(New Object() {"-10", "-9", "-8", "-7", "-6", "-5", "-4", "-3", "-2", "-1", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10"})
         Me.ComboBox3.Location = New System.Drawing.Point(40, 14)
         Me.ComboBox3.Name = "ComboBox3"
@@ -588,6 +590,7 @@ Partial Class Form1
         '
         'ComboBox5
         '
+        Me.ComboBox5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox5.Items.AddRange(New Object() {"0", "10", "20", "30", "40", "50", "60", "70", "80", "90", "100"})
         Me.ComboBox5.Location = New System.Drawing.Point(140, 14)
         Me.ComboBox5.Name = "ComboBox5"
@@ -629,6 +632,7 @@ Partial Class Form1
         '
         'ComboBox4
         '
+        Me.ComboBox4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox4.Items.AddRange(New Object() {"-10", "-9", "-8", "-7", "-6", "-5", "-4", "-3", "-2", "-1", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10"})
         Me.ComboBox4.Location = New System.Drawing.Point(40, 14)
         Me.ComboBox4.Name = "ComboBox4"
@@ -636,6 +640,7 @@ Partial Class Form1
         '
         'ComboBox6
         '
+        Me.ComboBox6.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox6.Items.AddRange(New Object() {"0", "10", "20", "30", "40", "50", "60", "70", "80", "90", "100"})
         Me.ComboBox6.Location = New System.Drawing.Point(140, 14)
         Me.ComboBox6.Name = "ComboBox6"
@@ -1249,6 +1254,7 @@ Partial Class Form1
         '
         'ComboBox2
         '
+        Me.ComboBox2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox2.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5"})
         Me.ComboBox2.Location = New System.Drawing.Point(240, 182)
         Me.ComboBox2.Name = "ComboBox2"

@@ -7,9 +7,11 @@ Public Class Form4
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        '　OK：英文を外（英語）の行として入力欄へ戻す
-        Form1.TextBox1.Text = TextBox2.Text
-        Form1.RadioButton2.Checked = True
+        '　OK：英文を外（英語）の行として入力欄へ戻す（空ならキャンセルと同じ）
+        If TextBox2.Text <> "" Then
+            Form1.TextBox1.Text = TextBox2.Text
+            Form1.RadioButton2.Checked = True
+        End If
         Me.Close()
     End Sub
 

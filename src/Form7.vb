@@ -39,7 +39,7 @@ Public Class Form7
         Next
 
         '現在の数表示
-        Label1.Text = UBound(Form1.yomi_Onsei, 2)
+        Label1.Text = UBound(Form1.yomi_Onsei, 2) + 1
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

@@ -27,7 +27,10 @@ Public Class DialogTests
                    Ui.Key(Keys.F2)
                    Assert.Equal({"外", "Good morning"}, {f.sinDatas(2, 1), f.sinDatas(3, 1)})
 
-                   ' 取消は何も変えない
+                   ' 英文が空の OK と取消は何も変えない
+                   Ui.OnDialog = Sub(d) DirectCast(d, Global.nareter.Form4).Button1.PerformClick()
+                   f.Button31.PerformClick()
+                   Assert.Equal("Good morning", f.TextBox1.Text)
                    Ui.OnDialog = Sub(d) DirectCast(d, Global.nareter.Form4).Button2.PerformClick()
                    f.Button31.PerformClick()
                    Assert.Equal("Good morning", f.TextBox1.Text)
@@ -68,6 +71,7 @@ Public Class DialogTests
                        f.Button23.PerformClick()
                        Dim q = Global.nareter.My.MyProject.Forms.Form7
                        Assert.Equal("読替試験", q.TextBox1.Text)
+                       Assert.Equal(CStr(UBound(f.yomi_Onsei, 2) + 1), q.Label1.Text)
                        Assert.False(Clipboard.ContainsText())
                        q.TextBox2.Text = "よみかえしけん"
                        q.Button3.PerformClick()

@@ -71,6 +71,7 @@ Public Class SubtitleTests
         Ui.Run(Sub()
                    Prepare("5")
                    Dim f = Ui.F
+                   f.ComboBox2.Text = "x" '一覧にない値は入らない
                    Work.Rows("1,2,0,a,0,100,0,v", "8,1,0,b,0,100,0,v", "13,1,0,c,0,100,0,v", "17,1,0,d,0,100,0,v", "20,1,0,e,0,100,0,v", "22,1,0,f,0,100,0,v", "24,1,0,g,0,100,0,v")
                    f.douga_Nagasa = 27
                    f.Button37.PerformClick()

@@ -19,6 +19,7 @@ Public Class VoiceTests
                    Assert.Equal(5, Global.nareter.My.MySettings.Default.myspeed)
                    Assert.Equal(80, Global.nareter.My.MySettings.Default.vol)
                    Assert.Equal(Color.Red, f.Label51.ForeColor)
+                   f.ComboBox3.Text = "" '一覧にない値は入らない
                    Assert.InRange(Seconds(Sub() f.Button26.PerformClick()), 0.8, 10)
 
                    ' SAPI の話者を選ぶと区分 2 で話す
