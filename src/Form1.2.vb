@@ -250,6 +250,9 @@ Partial Public Class Form1
         ElseIf Drag_X > 289 And Drag_X < 314 Or _
                Drag_X > 216 And Drag_X < 241 Then
             '◆動画をスローで表示
+            If Me.douga_yomikomi_nashi_FL = True Or Me.no_Doga_FL = True Then
+                Exit Sub
+            End If
             stop_pos = CInt(AxWindowsMediaPlayer1.Ctlcontrols.currentPosition) '再生状態を停止時の位置に戻す
 
             AxWindowsMediaPlayer1.Ctlcontrols.play() '再生状態を停止時の位置に戻す
@@ -363,6 +366,8 @@ Partial Public Class Form1
         Else
             Me.Timer1.Start() 'データがない場合にクリックした時に再生開始の様な
             Me.no_Doga_FL = True '動画がない場合
+            nashi_Start_pos = stop_pos
+            nashi_Tokei.Restart()
         End If
 
         ' The fired flags are cleared again here, so every line can fire once in the new run.

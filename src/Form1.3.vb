@@ -197,6 +197,7 @@ Partial Public Class Form1
                 TextBox12.Text = sinDatas(0, Gyoselected)
                 TextBox2.Text = sinDatas(1, Gyoselected)
                 Label31.Text = sinDatas(3, Gyoselected)
+                Label2.Text = sinDatas(1, Gyoselected)
                 ' TrackBar.Value throws if the stored text is not numeric or lies outside the
                 ' bar's range. The Catch below then shows the edit error.
                 TrackBar2.Value = sinDatas(5, Gyoselected)

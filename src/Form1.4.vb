@@ -337,6 +337,7 @@ Partial Public Class Form1
                 ' example, 1536 bytes shows as 2.
                 ListView3.Items(a).SubItems.Add(Math.Round(GetLength(m), 1, MidpointRounding.AwayFromZero))
                 ListView3.Items(a).SubItems.Add(Math.Round(FileLen(m) / 1024, 0, MidpointRounding.AwayFromZero))
+                ListView3.Items(a).Selected = (ListView3.Items(a).Text = OpenFileDialog1.SafeFileName) '取り込んだ音を選ぶ
                 a = a + 1
 
             Next

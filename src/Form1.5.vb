@@ -579,7 +579,7 @@ Partial Public Class Form1
 
         MessageBox.Show("作成する動画ファイルを選択してください。登録文章は現状のままになります。")
         dougaTime_FL = False
-        s_Douga_in()
+        s_Douga_in(True)
         ' This marks unsaved work, so opening another project warns first.
         dataSaveFlug = True
         Label55.Text = "操作OK"

@@ -103,6 +103,8 @@ Partial Public Class Form1
     Dim holH_name As String = ""
     Dim holH1_name As String = ""
     Dim m_form4 As Form4
+    Dim nashi_Tokei As New Stopwatch                                   '動画なし再生の時計
+    Dim nashi_Start_pos As Double = 0                                  '動画なし再生を始めた位置
 
     Private Declare Function MoveWindow Lib "user32" (ByVal hWnd As Long, ByVal x As Integer, ByVal y As Integer, _
         ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Integer) As Integer
@@ -232,6 +234,7 @@ Partial Public Class Form1
             Label5.Text = AxWindowsMediaPlayer1.currentMedia.durationString
             stop_pos = 0
             Label9.Text = 0
+            Label34.Text = Label4.Text '残り（Label9 が元から 0 だと TextChanged が来ない）
             TextBox5.Text = 0 '挿入テキスト
             TextBox12.Text = 0 '修正テキスト
             dougaTime_FL = True
@@ -246,7 +249,7 @@ Partial Public Class Form1
     '再生位置の表示
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         If no_Doga_FL = True Then
-            stop_pos = stop_pos + Timer1.Interval / 1000 '動画なし
+            stop_pos = nashi_Start_pos + nashi_Tokei.Elapsed.TotalSeconds '動画なし
         Else
             stop_pos = AxWindowsMediaPlayer1.Ctlcontrols.currentPosition
         End If
@@ -456,12 +459,13 @@ Partial Public Class Form1
 #End Region
 
 #Region "動画と音の読み込み"
-    Sub s_Douga_in()
+    'douga_henko: 動画変更（取消なら読み込み済みの動画のまま、名称はあればそのまま）
+    Sub s_Douga_in(Optional ByVal douga_henko As Boolean = False)
         OpenFileDialog1.Filter = "動画ファイル|*.mp4;*.wmv;*.avi;*.mov;*.mpg"
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             TextBox8.Text = OpenFileDialog1.FileName
-            If TextBox11.Text = "" Then
+            If TextBox11.Text = "" Or douga_henko = False Then
                 TextBox11.Text = System.IO.Path.GetFileNameWithoutExtension(TextBox8.Text)
             End If
             TextBox9.Text = TextBox11.Text    '録音Name
@@ -472,7 +476,8 @@ Partial Public Class Form1
             doug_ini_C = 0
             Timer3.Start()              '動画の初期化呼出
             stopFL = False
-        Else
+            douga_yomikomi_nashi_FL = False
+        ElseIf douga_henko = False Then
             douga_yomikomi_nashi_FL = True
         End If
     End Sub

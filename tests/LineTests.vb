@@ -77,12 +77,13 @@ Public Class LineTests
                                 Enumerable.Range(1, 3).Select(Function(i) String.Join(",", f.sinDatas(0, i), f.sinDatas(1, i), f.sinDatas(2, i), f.sinDatas(3, i))).ToArray())
                    Assert.Equal(f.Label36.Text, f.sinDatas(5, 1))
 
-                   ' 音の行を修正する
+                   ' 音の行を修正する（一覧で別の音を選んであっても長さは行のまま）
+                   f.ListView3.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "bgm.mp3").Selected = True
                    f.ListView1.Items(0).Selected = True
                    f.Button14.PerformClick()
                    f.TextBox12.Text = "3"
                    Ui.Key(Keys.F3)
-                   Assert.Equal("3", f.sinDatas(0, 1))
+                   Assert.Equal({"3", "1"}, {f.sinDatas(0, 1), f.sinDatas(1, 1)})
                    Assert.Contains("修正しました", Ui.Shown)
                End Sub)
     End Sub
@@ -100,9 +101,10 @@ Public Class LineTests
                    Assert.True(IO.File.Exists(f.myHolderPath & "/data/oto/beep_import.wav"))
                    Dim item = f.ListView3.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "beep_import.wav")
                    Assert.Equal("2", item.SubItems(1).Text)
-                   Assert.Equal("beep_import.wav", f.Label31.Text)
+                   Assert.Equal({"beep_import.wav", "2"}, {f.Label31.Text, f.Label2.Text})
 
                    ' 試聴: 選ぶと一度鳴る
+                   item.Selected = False
                    f.AxWindowsMediaPlayer2.Ctlcontrols.stop()
                    item.Selected = True
                    Assert.Equal(WMPLib.WMPPlayState.wmppsPlaying, f.AxWindowsMediaPlayer2.playState)

@@ -8,29 +8,41 @@ Public Class ProjectTests
     Public Sub NewProjectLoadsTheVideoAndSizesTheTimeline()
         Ui.Run(Sub()
                    Work.Rows("1,2,0,古い行,0,100,0,eSpeak Japanese")
-                   Work.NewProject()
                    Dim f = Ui.F
+                   f.TextBox11.Text = "前の名称"
+                   f.Label9.Text = "0"
+                   f.Label34.Text = ""
+                   Work.NewProject()
                    Assert.Equal(0, UBound(f.sinDatas, 2))
                    Assert.Equal(0, f.ListView1.Items.Count)
                    Assert.Equal(Work.TestVideo(), f.TextBox8.Text)
                    Assert.Equal("nareter_test6", f.TextBox9.Text)
                    Assert.Equal(6 * 10 + 100, f.PictureBox1.Width)
                    Assert.Equal("00:06", f.Label5.Text)
+                   Assert.Equal("6", f.Label34.Text)
                End Sub)
     End Sub
 
     <Fact>
     Public Sub ChangeVideoKeepsTheLines()
         Ui.Run(Sub()
-                   Work.NewProject()
                    Dim f = Ui.F
+                   f.dataSaveFlug = False
+                   f.新規作成ToolStripMenuItem.PerformClick() '動画なし（ファイル選択を取消）
                    Work.Rows("1,2,0,残る行,0,100,0,eSpeak Japanese")
+                   f.Label4.Text = ""
                    Ui.Files.Enqueue(Work.TestVideo(8))
                    f.ToolStripMenuItem7.PerformClick()
                    Assert.True(Ui.WaitFor(Function() f.Label4.Text = "8", 15))
                    Assert.Equal("残る行", f.sinDatas(3, 1))
                    Assert.Equal(Work.TestVideo(8), f.TextBox8.Text)
                    Assert.True(f.dataSaveFlug)
+
+                   ' 選んだ動画は再生できる。動画変更の取消でもそのまま
+                   f.ToolStripMenuItem7.PerformClick()
+                   f.Button13.PerformClick()
+                   Assert.DoesNotContain("動画読み込みしてから実行してください", Ui.Shown)
+                   Ui.Click(f.PictureBox2, 260)
                End Sub)
     End Sub
 

@@ -165,7 +165,6 @@ Public Module Work
     Public Sub NewProject(Optional seconds As Integer = 6)
         Dim f = Ui.F
         Ui.WaitFor(Function() f.AxWindowsMediaPlayer1.playState <> WMPLib.WMPPlayState.wmppsPlaying, 15)
-        f.TextBox11.Text = ""
         f.Label4.Text = ""
         Ui.Files.Enqueue(TestVideo(seconds))
         f.新規作成ToolStripMenuItem.PerformClick()
