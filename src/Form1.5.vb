@@ -262,7 +262,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
-        System.Diagnostics.Process.Start("http://narration-site.example/")
+        System.Diagnostics.Process.Start("EXPLORER.EXE", "http://narration-site.example/")
 
     End Sub
 
@@ -526,7 +526,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        System.Diagnostics.Process.Start(myHolderPath & "\data\oto")
+        System.Diagnostics.Process.Start("EXPLORER.EXE", """" & myHolderPath & "\data\oto""")
 
     End Sub
 

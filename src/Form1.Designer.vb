@@ -919,7 +919,6 @@ Partial Class Form1
         Me.TabPage1.Controls.Add(Me.CheckBox5)
         Me.TabPage1.Controls.Add(Me.Label33)
         Me.TabPage1.Controls.Add(Me.CheckBox6)
-        Me.TabPage1.Controls.Add(Me.GroupBox1)
         Me.TabPage1.Location = New System.Drawing.Point(4, 22)
         Me.TabPage1.Name = "TabPage1"
         Me.TabPage1.Size = New System.Drawing.Size(332, 244)
@@ -1119,7 +1118,7 @@ Partial Class Form1
         Me.GroupBox1.Controls.Add(Me.Button15)
         Me.GroupBox1.Controls.Add(Me.CheckBox3)
         Me.GroupBox1.Visible = False
-        Me.GroupBox1.Location = New System.Drawing.Point(5, 196)
+        Me.GroupBox1.Location = New System.Drawing.Point(10, 726)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(320, 46)
         Me.GroupBox1.Text = "ビデオエデタ"
@@ -1417,8 +1416,9 @@ Partial Class Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1280, 730)
+        Me.ClientSize = New System.Drawing.Size(1280, 776)
         Me.Controls.Add(Me.PictureBox3)
+        Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.GroupBox21)
         Me.Controls.Add(Me.Button9)
         Me.Controls.Add(Me.Label17)

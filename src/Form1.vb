@@ -489,10 +489,15 @@ Partial Public Class Form1
         s_AXsaisei(Label31.Text)
     End Sub
 
-    'Button32 で並べたフォルダーの窓を元の位置に戻す
+    'Button32 で並べたフォルダーの窓を元の位置に戻して閉じる
     Sub Hol_close()
         MoveWindow(holHWNG, holX, holY, holW, holH, 1)
         MoveWindow(holHWNG1, holX1, holY1, holW1, holH1, 1)
+        Dim objIE = GetObject("new:9BA05972-F6A8-11CF-A442-00A0C90A8F39")
+        For i As Integer = objIE.Count - 1 To 0 Step -1
+            Dim obj = objIE.Item(i)
+            If obj.HWND = holHWNG Or obj.HWND = holHWNG1 Then obj.Quit()
+        Next
     End Sub
 #End Region
 

@@ -18,42 +18,47 @@ Module ExplorerStub
         Return New ShellWindows
     End Function
 
+    ' 記録の一行が一つの窓。閉じた窓の行は空になるので、行番号から作る HWND は変わらない
     Public Class ShellWindows
+        Private ReadOnly lines As Integer()
         Private ReadOnly folders As String()
         Friend Sub New()
-            folders = If(File.Exists(ListFile), File.ReadAllLines(ListFile).Where(Function(l) l <> "").ToArray(), New String() {})
+            folders = If(File.Exists(ListFile), File.ReadAllLines(ListFile), New String() {})
+            lines = Enumerable.Range(0, folders.Length).Where(Function(i) folders(i) <> "").ToArray()
         End Sub
         Public ReadOnly Property Count As Integer
             Get
-                Return folders.Length
+                Return lines.Length
             End Get
         End Property
         Public Function Item(index As Integer) As ShellWindow
-            Return New ShellWindow(folders(index), 1000 + index)
+            Return New ShellWindow(folders(lines(index)), lines(index))
         End Function
     End Class
 
     Public Class ShellWindow
         Private ReadOnly folder As String
+        Private ReadOnly line As Integer
         Public ReadOnly Property HWND As Long
         Public ReadOnly Property Left As Integer = 100
         Public ReadOnly Property Top As Integer = 100
         Public ReadOnly Property Width As Integer = 800
         Public ReadOnly Property Height As Integer = 600
-        Friend Sub New(folder As String, handle As Long)
+        Friend Sub New(folder As String, line As Integer)
             Me.folder = folder
-            HWND = handle
+            Me.line = line
+            HWND = 1000 + line
         End Sub
         Public ReadOnly Property LocationURL As String
             Get
                 Return New Uri(folder).AbsoluteUri
             End Get
         End Property
-        ' 窓を閉じる: 記録から消す
+        ' 窓を閉じる: 記録のその行を空にする
         Public Sub Quit()
-            Dim rest As New List(Of String)(File.ReadAllLines(ListFile))
-            rest.Remove(folder)
-            File.WriteAllLines(ListFile, rest)
+            Dim all As String() = File.ReadAllLines(ListFile)
+            all(line) = ""
+            File.WriteAllLines(ListFile, all)
         End Sub
     End Class
 

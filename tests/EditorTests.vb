@@ -45,18 +45,28 @@ Public Class EditorTests
                    f.TextBox9.Text = "editor_test"
                    IO.Directory.CreateDirectory(f.myHolderPath & "/録音/editor_test")
                    Dim list As String = IO.Path.Combine(IO.Path.GetTempPath(), "explorer_windows.txt")
-                   IO.File.Delete(list)
+                   IO.File.WriteAllLines(list, {"/keep_open"})
                    f.CheckBox3.Checked = True
                    f.Button32.PerformClick()
-                   Assert.Equal({IO.Path.GetDirectoryName(Work.TestVideo(4)), f.myHolderPath & "/録音/editor_test"}, IO.File.ReadAllLines(list))
+                   Assert.Equal({"/keep_open", IO.Path.GetDirectoryName(Work.TestVideo(4)), f.myHolderPath & "/録音/editor_test"}, IO.File.ReadAllLines(list))
                    Assert.True(Ui.Priv("holder_open_Fl"))
-                   Assert.Equal({1000L, 1001L}, {CLng(Ui.Priv("holHWNG1")), CLng(Ui.Priv("holHWNG"))})
+                   Assert.Equal({1001L, 1002L}, {CLng(Ui.Priv("holHWNG1")), CLng(Ui.Priv("holHWNG"))})
                    Assert.Equal({100, 800}, {CInt(Ui.Priv("holX")), CInt(Ui.Priv("holW"))})
                    f.Button32.PerformClick()
                    Assert.Contains("ファイルは開いてます", Ui.Shown)
 
+                   ' 閉じるのは並べた二つの窓だけ
                    f.Button15.PerformClick()
                    Assert.False(Ui.Priv("holder_open_Fl"))
+                   Assert.Equal({"/keep_open"}, IO.File.ReadAllLines(list).Where(Function(l) l <> ""))
+
+                   ' 個別録音のページでは個別録音のフォルダーを開く
+                   f.TabControl1.SelectedIndex = 2
+                   IO.Directory.CreateDirectory(f.myHolderPath & "/個別録音/editor_test")
+                   f.Button32.PerformClick()
+                   Assert.Contains(f.myHolderPath & "/個別録音/editor_test", IO.File.ReadAllLines(list))
+                   f.Button15.PerformClick()
+                   f.TabControl1.SelectedIndex = 0
 
                    ' フォト（ms-photos:）が開けば、開けなかった知らせは出ない
                    f.Button33.PerformClick()
@@ -68,13 +78,24 @@ Public Class EditorTests
     End Sub
 
     <Fact>
-    Public Sub MixerAndSoundSettingsLookForTheirWindowsProgramsQuietly()
+    Public Sub SoundFolderWebSiteMixerAndSoundSettingsOpen()
         Ui.Run(Sub()
                    Dim f = Ui.F
                    f.TabControl1.SelectedIndex = 0
                    f.Button29.PerformClick()
                    f.Button30.PerformClick()
                    Assert.Empty(Ui.Shown)
+
+                   ' 音フォルダはエクスプローラーで、ホームページはエクスプローラーから既定のブラウザーで開く
+                   f.TabControl2.SelectedIndex = 1
+                   Dim tmp As String = IO.Path.GetTempPath()
+                   IO.File.Delete(tmp & "explorer_windows.txt")
+                   IO.File.Delete(tmp & "browser.txt")
+                   f.Button3.PerformClick()
+                   f.ToolStripMenuItem5.PerformClick()
+                   Dim opened = Function(name As String, target As String) IO.File.Exists(tmp & name) AndAlso IO.File.ReadAllLines(tmp & name).Contains(target)
+                   Assert.True(Ui.WaitFor(Function() opened("explorer_windows.txt", f.myHolderPath & "/data/oto") AndAlso
+                                              opened("browser.txt", "http://narration-site.example/"), 5))
                End Sub)
     End Sub
 End Class
