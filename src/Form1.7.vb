@@ -175,7 +175,8 @@ Partial Public Class Form1
 
         Next i
 
-        ' ComboBox2 only offers numbers, so the conversion to Short succeeds. A value of 0 turns extension off.
+        ' ComboBox2 only offers numbers, so the conversion to Short succeeds. A value of 0 turns
+        ' extension off.
         jima = ComboBox2.Text
 
         If jima = 0 Then
