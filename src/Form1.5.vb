@@ -270,7 +270,7 @@ Partial Public Class Form1
         Form5.Show()
     End Sub
 
-    Private Sub Label9_TextChanged(sender As Object, e As EventArgs) Handles Label9.TextChanged
+    Private Sub Label9_TextChanged(sender As Object, e As EventArgs) Handles Label9.TextChanged, Label4.TextChanged
         ' Val turns non-numeric text into 0. For example, "120" and "45" give 75.
         Label34.Text = Val(Label4.Text) - Val(Label9.Text)
     End Sub

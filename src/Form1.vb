@@ -234,7 +234,6 @@ Partial Public Class Form1
             Label5.Text = AxWindowsMediaPlayer1.currentMedia.durationString
             stop_pos = 0
             Label9.Text = 0
-            Label34.Text = Label4.Text '残り（Label9 が元から 0 だと TextChanged が来ない）
             TextBox5.Text = 0 '挿入テキスト
             TextBox12.Text = 0 '修正テキスト
             dougaTime_FL = True
