@@ -139,10 +139,11 @@ Partial Public Class Form1
 
                     Dim flt2 As Integer
                     ' Second half: an existing start falls inside the new span. A new start of 15
-                    ' with Label2 = 8 ends at 23, which is at or past 20, so flt2 is set. Together
-                    ' the two halves catch any overlap, including touching ends.
+                    ' with Label2 = 8 ends at 23, which is at or past 20, so flt2 is set. A new BGM
+                    ' spans the 10 it is stored with. Together the two halves catch any overlap,
+                    ' including touching ends.
                     If Val(TextBox12.Text) <= Val(sinDatas(0, sinDataN)) AndAlso
-                        Val(TextBox12.Text) + Val(Label2.Text) >= Val(sinDatas(0, sinDataN)) Then
+                        Val(TextBox12.Text) + If(RadioButton4.Checked, 10, Val(Label2.Text)) >= Val(sinDatas(0, sinDataN)) Then
                         flt2 = 1
                     Else
                         flt2 = 0
@@ -342,7 +343,7 @@ Partial Public Class Form1
 
             Next
 
-            Label31.Text = OpenFileDialog1.SafeFileName
+            If RV = Windows.Forms.DialogResult.OK Then Label31.Text = OpenFileDialog1.SafeFileName
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -444,6 +445,12 @@ Partial Public Class Form1
 
         Dim sprFile As System.IO.FileInfo =
               New System.IO.FileInfo(myHolderPath & "\data\tmp\testonsei\TEST.wav")
+
+        ' Before the first recording test there is no file to measure or play.
+        If Not sprFile.Exists Then
+            MessageBox.Show("録音データがありません")
+            Exit Sub
+        End If
 
         Dim size As Long = sprFile.Length()
 

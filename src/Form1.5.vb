@@ -46,9 +46,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub kakikomi(filename)
+        Dim writingFile As System.IO.StreamWriter
+        writingFile = Nothing
         Try
-            Dim writingFile As System.IO.StreamWriter
-            writingFile = Nothing
 
             Dim text As String = ""
 
@@ -89,6 +89,8 @@ Partial Public Class Form1
             MessageBox.Show("書き込みしました")
 
         Catch ex As Exception
+            ' A file left open stays locked, so it is closed on a failure too.
+            If Not (writingFile Is Nothing) Then writingFile.Close()
             MessageBox.Show(ex.Message)
         End Try
 
@@ -177,9 +179,11 @@ Partial Public Class Form1
             items = sr.ReadLine().Split(",")  'split文字列を分割
             If iu = 0 Then
                 ' Saved projects carry the marker in the third field. On a mismatch the loop ends,
-                ' but the list, timeline and video steps below still run on the emptied table.
-                If items(2) <> "narretor_V5" Then
+                ' but the list, timeline and video steps below still run on the emptied table. The
+                ' name is cleared, so a later save asks for one instead of overwriting that file.
+                If UBound(items) < 2 OrElse items(2) <> "narretor_V5" Then
                     MessageBox.Show("適合してないファイルです。")
+                    TextBox11.Text = ""
                     Exit Do
                 End If
                 TextBox8.Text = CStr(items(0))

@@ -66,7 +66,7 @@ Partial Public Class Form1
         stopFL = False
         myVolume_eng = ComboBox6.Text
         Speed_N_Eng = ComboBox4.Text
-        sapi_vol = myVolume_eng
+        sapi_vol_eng = myVolume_eng
         sapi_speed_N_eng = Speed_N_Eng
         If mykoe_kubun_eng = "4" Then
             'sapiのドキュメント音声設定を取得してから、読み上げへ設定
@@ -167,12 +167,16 @@ Partial Public Class Form1
             objExp = objIE0.Item(i)
             Dim Identifier0 As Long = objExp.hwnd
 
-            Dim path0 As New Uri(objExp.LocationURL)
+            ' A window with no file location, such as the computer overview, is no folder window
+            ' and is passed over.
+            Dim path0 As Uri = Nothing
+            If Not Uri.TryCreate(objExp.LocationURL, UriKind.Absolute, path0) Then Continue For
 
             Dim objexpolUrl As String = objExp.LocationURL
             Dim objexpolUrlARR() As String = objexpolUrl.Split("/")
             ' Only the last URL segment is compared. Where it is percent-encoded, such as a
-            ' Japanese folder name, only the part before the first % is kept.
+            ' Japanese folder name, only the part before the first % is kept. An empty segment (a
+            ' drive root, or a name encoded from its first letter) matches no folder.
             Dim objexpolUrlStr As String = objexpolUrlARR(UBound(objexpolUrlARR))
             Debug.WriteLine(Identifier0)
             Debug.WriteLine(path0)
@@ -181,7 +185,7 @@ Partial Public Class Form1
                 objexpolUrlStr = objexpolUrlARR2(0)
             End If
 
-            If code0Str.Contains(objexpolUrlStr) Or code0StrParent.Contains(objexpolUrlStr) Then
+            If objexpolUrlStr <> "" AndAlso (code0Str.Contains(objexpolUrlStr) Or code0StrParent.Contains(objexpolUrlStr)) Then
                 objExp.Quit()
             End If
 
@@ -218,8 +222,10 @@ Partial Public Class Form1
                     obj = objIE.Item(i)
 
                     ' Uri.ToString gives the unescaped form, so non-ASCII folder names can match
-                    ' code0Str after the slashes are flipped.
-                    Dim path As New Uri(obj.LocationURL)
+                    ' code0Str after the slashes are flipped. A window with no file location is
+                    ' passed over, as above.
+                    Dim path As Uri = Nothing
+                    If Not Uri.TryCreate(obj.LocationURL, UriKind.Absolute, path) Then Continue For
 
                     Dim pathWK As String = path.ToString
                     pathWK = pathWK.Replace("/", "\")
@@ -409,7 +415,7 @@ Partial Public Class Form1
                 Dim wkFisrt As String = If(arrOut(0).Length >= 2, arrOut(0).Substring(0, 2), arrOut(0))
 
                 If wkFisrt = "##" Then
-                    arrOut(0) = arrOut(0).Replace("##", "")
+                    arrOut(0) = arrOut(0).Substring(2)
                     ListView2.Items.Add(arrOut(0))
                     ' x counts only the items added here, so Items(x) is the item just added only
                     ' when ListView2 starts empty.
@@ -619,9 +625,10 @@ Partial Public Class Form1
                 p.StartInfo.Arguments = arguments
                 p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 p.Start()
-                ' The UI thread waits here until ffmpeg exits. The exit code is not read, so the
-                ' message below shows whatever ffmpeg did.
+                ' The UI thread waits here until ffmpeg exits. A failed run goes to the merge
+                ' error below.
                 p.WaitForExit()
+                If p.ExitCode <> 0 Then Throw New ApplicationException("ffmpeg: " & p.ExitCode)
                 Label33.Visible = False
                 MessageBox.Show("結合した動画をディスクトップへ出力しましたので確認ください。")
                 Button34.Enabled = True

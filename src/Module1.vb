@@ -520,7 +520,7 @@ Module Module1
             Loop
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message & "  waveファイルを作成できませんでした")
         Finally
             ' Dispose releases the wave file.
             s.Dispose()
@@ -550,7 +550,7 @@ Module Module1
             Loop
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message & "  waveファイルを作成できませんでした")
         Finally
             s.Dispose()
 

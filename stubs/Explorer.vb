@@ -49,8 +49,10 @@ Module ExplorerStub
             Me.line = line
             HWND = 1000 + line
         End Sub
+        ' シェルの場所（"::{CLSID}"、コンピューターなど）の窓にはファイルの場所がない
         Public ReadOnly Property LocationURL As String
             Get
+                If folder.StartsWith("::") Then Return ""
                 Return New Uri(folder).AbsoluteUri
             End Get
         End Property

@@ -30,6 +30,13 @@ Public Class EditorTests
                    f.Button34.PerformClick()
                    Assert.Contains("同一動画が出力されています。移動または削除してから実施ください", Ui.Shown)
                    IO.File.Delete(output)
+
+                   ' 音のない動画は混ぜられず、結合エラーを知らせる
+                   f.TextBox8.Text = IO.Path.Combine(IO.Path.GetTempPath(), "nareter_silent.mp4")
+                   Process.Start(New ProcessStartInfo("ffmpeg", "-loglevel error -y -f lavfi -i color=s=160x90:d=2 -pix_fmt yuv420p """ & f.TextBox8.Text & """") With {.UseShellExecute = False}).WaitForExit()
+                   f.Button34.PerformClick()
+                   Assert.Contains(Ui.Shown, Function(m) m.StartsWith("＜結合エラー発生＞"))
+                   Assert.False(IO.File.Exists(output))
                End Sub)
     End Sub
 
@@ -45,12 +52,14 @@ Public Class EditorTests
                    f.TextBox9.Text = "editor_test"
                    IO.Directory.CreateDirectory(f.myHolderPath & "/録音/editor_test")
                    Dim list As String = IO.Path.Combine(IO.Path.GetTempPath(), "explorer_windows.txt")
-                   IO.File.WriteAllLines(list, {"/keep_open"})
+                   Dim computer As String = "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}" 'ファイルの場所のない窓
+                   IO.File.WriteAllLines(list, {"/keep_open", computer})
                    f.CheckBox3.Checked = True
                    f.Button32.PerformClick()
-                   Assert.Equal({"/keep_open", IO.Path.GetDirectoryName(Work.TestVideo(4)), f.myHolderPath & "/録音/editor_test"}, IO.File.ReadAllLines(list))
+                   Assert.Equal({"/keep_open", computer, IO.Path.GetDirectoryName(Work.TestVideo(4)), f.myHolderPath & "/録音/editor_test"}, IO.File.ReadAllLines(list))
+                   Assert.DoesNotContain("開けませんでした。", Ui.Shown)
                    Assert.True(Ui.Priv("holder_open_Fl"))
-                   Assert.Equal({1001L, 1002L}, {CLng(Ui.Priv("holHWNG1")), CLng(Ui.Priv("holHWNG"))})
+                   Assert.Equal({1002L, 1003L}, {CLng(Ui.Priv("holHWNG1")), CLng(Ui.Priv("holHWNG"))})
                    Assert.Equal({100, 800}, {CInt(Ui.Priv("holX")), CInt(Ui.Priv("holW"))})
                    f.Button32.PerformClick()
                    Assert.Contains("ファイルは開いてます", Ui.Shown)
@@ -58,7 +67,7 @@ Public Class EditorTests
                    ' 閉じるのは並べた二つの窓だけ
                    f.Button15.PerformClick()
                    Assert.False(Ui.Priv("holder_open_Fl"))
-                   Assert.Equal({"/keep_open"}, IO.File.ReadAllLines(list).Where(Function(l) l <> ""))
+                   Assert.Equal({"/keep_open", computer}, IO.File.ReadAllLines(list).Where(Function(l) l <> ""))
 
                    ' 個別録音のページでは個別録音のフォルダーを開く
                    f.TabControl1.SelectedIndex = 2

@@ -36,6 +36,17 @@ Public Class LineTests
                    Assert.Equal("さようなら", f.sinDatas(3, 1))
                    Assert.False(f.Label17.Visible)
                    Assert.True(f.dataSaveFlug)
+
+                   ' 長さを測る WAV が書けなければ知らせる
+                   Dim test As String = f.myHolderPath & "/data/oto/test"
+                   IO.Directory.Move(test, test & "_moved")
+                   Try
+                       f.RadioButton1.Checked = True
+                       Ui.Key(Keys.F2)
+                   Finally
+                       IO.Directory.Move(test & "_moved", test)
+                   End Try
+                   Assert.Contains(Ui.Shown, Function(m) m.EndsWith("waveファイルを作成できませんでした"))
                End Sub)
     End Sub
 

@@ -121,8 +121,12 @@ Public Class PlayTests
                    f.TabControl1.SelectedIndex = 0
                    f.RadioButton20.Checked = True
                    f.RadioButton17.Checked = True
-                   f.Button28.PerformClick()
                    Dim wav As String = f.myHolderPath & "/data/tmp/testonsei/TEST.wav"
+                   IO.File.Delete(wav)
+                   f.Button27.PerformClick() '録音テストの前は聞く音がない
+                   Assert.Equal({"録音データがありません"}, Ui.Shown)
+                   Ui.Shown.Clear()
+                   f.Button28.PerformClick()
                    Assert.Equal({1, 16000, 8}, Header(wav))
                    Assert.True(New IO.FileInfo(wav).Length > 16000 * 4)
                    Dim sw As Stopwatch = Stopwatch.StartNew()
@@ -139,7 +143,8 @@ Public Class PlayTests
         Ui.Run(Sub()
                    Dim f = Ui.F
                    Work.Rows("1,1,0,こんにちは,0,100,0,eSpeak Japanese", "3,1,外,hello there,0,100,外,eSpeak English",
-                             "5,1,0,さようなら,0,100,2,eSpeak SAPI Japanese", "7,1,外,good bye,0,100,4,eSpeak SAPI English", "9,1,音,chime.wav,,50,,")
+                             "5,1,0,さようなら,0,100,2,eSpeak SAPI Japanese", "7,1,外,good bye,0,100,4,eSpeak SAPI English", "9,1,音,chime.wav,,50,,",
+                             "11,1,外,from another PC,0,100,外,Microsoft Zira Desktop")
                    f.TabControl1.SelectedIndex = 2
                    f.TextBox10.Text = "kobetsu_test"
                    Dim dir As String = f.myHolderPath & "/個別録音/kobetsu_test"
@@ -151,6 +156,8 @@ Public Class PlayTests
                        Assert.True(New IO.FileInfo(wav).Length > 10000)
                    Next
                    Assert.Contains(f.myHolderPath & "\個別録音\kobetsu_test" & "に個別ファイルを出力しました", Ui.Shown)
+                   ' この PC にない話者の行は書けなかったと知らせる
+                   Assert.Contains(Ui.Shown, Function(m) m.EndsWith("waveファイルを作成できませんでした"))
                End Sub)
     End Sub
 End Class

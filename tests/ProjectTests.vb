@@ -94,6 +94,14 @@ Public Class ProjectTests
                    f.ToolStripMenuItem2.PerformClick()
                    Assert.Contains("適合してないファイルです。", Ui.Shown)
                    Assert.Equal(0, UBound(f.sinDatas, 2))
+                   Assert.Equal("", f.TextBox11.Text) '保存でそのファイルを上書きしない
+
+                   ' 一行目の区切りが三つに満たないメモも断る
+                   IO.File.WriteAllText(path, "メモ" & vbCrLf, SJis)
+                   Ui.Shown.Clear()
+                   Ui.Files.Enqueue(path)
+                   f.ToolStripMenuItem2.PerformClick()
+                   Assert.Contains("適合してないファイルです。", Ui.Shown)
                End Sub)
     End Sub
 

@@ -35,8 +35,11 @@ Public Class VoiceTests
                    ' 英語の話者
                    f.RadioButton2.Checked = True
                    f.ComboBox4.Text = "-3"
+                   f.ComboBox6.Text = "50"
                    Assert.Equal(-3, CInt(Global.nareter.Module1.Speed_N_Eng))
                    Assert.InRange(Seconds(Sub() f.Button6.PerformClick()), 0.5, 10)
+                   Assert.Equal({100, 50}, {CInt(Global.nareter.Module1.sapi_vol), CInt(Global.nareter.Module1.sapi_vol_eng)})
+                   f.ComboBox6.Text = "100"
                    f.ListView7.Items(1).Selected = True
                    Assert.Equal("4", Global.nareter.Module1.mykoe_kubun_eng)
                    Assert.InRange(Seconds(Sub() f.Button6.PerformClick()), 0.5, 10)

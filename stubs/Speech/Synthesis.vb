@@ -80,7 +80,9 @@ Namespace System.Speech.Synthesis
             _voice = found
         End Sub
 
+        ' 書き出し先のファイルをここで作る（フォルダーがなければ例外）
         Public Sub SetOutputToWaveFile(path As String, formatInfo As AudioFormat.SpeechAudioFormatInfo)
+            IO.File.Create(path.Replace("\", "/")).Dispose()
             _outFile = path
             _format = formatInfo
         End Sub
