@@ -299,9 +299,9 @@ Partial Public Class Form1
             Next
 
 
-            ' Playing state, 3: the video is already running, so the timers just started and the
-            ' cleared flags are enough.
-            If AxWindowsMediaPlayer1.playState = 3 Then
+            ' Playing: the video is already running, so the timers just started and the cleared
+            ' flags are enough.
+            If AxWindowsMediaPlayer1.playState = WMPPlayState.wmppsPlaying Then
                 Exit Sub
             End If
 
@@ -311,7 +311,7 @@ Partial Public Class Form1
                Or AxWindowsMediaPlayer1.playState = WMPPlayState.wmppsReady Then
                 s_onsei_nihonStart()
 
-            ElseIf AxWindowsMediaPlayer1.playState = 2 Then
+            ElseIf AxWindowsMediaPlayer1.playState = WMPPlayState.wmppsPaused Then
                 AxWindowsMediaPlayer1.Ctlcontrols.currentPosition = stop_pos
                 AxWindowsMediaPlayer1.Ctlcontrols.play()
                 Call s_filetolist()

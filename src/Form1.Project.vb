@@ -355,10 +355,14 @@ Partial Public Class Form1
         play_start = AxWindowsMediaPlayer1.playState
 
         If douga_yomikomi_nashi_FL = False Then
-            ' Play is refused while the player is undefined (0), scanning (4, 5), buffering (6),
-            ' waiting (7) or transitioning (9). Stopped, paused, playing, ended and ready states
-            ' pass.
-            If play_start = 0 OrElse play_start = 4 OrElse play_start = 5 OrElse play_start = 6 OrElse play_start = 7 OrElse play_start = 9 Then
+            ' Play is refused while the player is undefined, scanning, buffering, waiting or
+            ' transitioning. Stopped, paused, playing, ended and ready states pass.
+            If play_start = WMPPlayState.wmppsUndefined OrElse _
+                       play_start = WMPPlayState.wmppsScanForward OrElse _
+                       play_start = WMPPlayState.wmppsScanReverse OrElse _
+                       play_start = WMPPlayState.wmppsBuffering OrElse _
+                       play_start = WMPPlayState.wmppsWaiting OrElse _
+                       play_start = WMPPlayState.wmppsTransitioning Then
                 Exit Sub
             End If
         End If
@@ -666,25 +670,25 @@ Partial Public Class Form1
         If bitRate = 16 Then
             Select Case SampleRate
                 Case 22050
-                    sapi_Rate = 22
+                    sapi_Rate = SAFT22kHz16BitMono
 
                 Case 16000
-                    sapi_Rate = 18
+                    sapi_Rate = SAFT16kHz16BitMono
 
                 Case 8000
-                    sapi_Rate = 6
+                    sapi_Rate = SAFT8kHz16BitMono
 
             End Select
         ElseIf bitRate = 8 Then
             Select Case SampleRate
                 Case 22050
-                    sapi_Rate = 20
+                    sapi_Rate = SAFT22kHz8BitMono
 
                 Case 16000
-                    sapi_Rate = 16
+                    sapi_Rate = SAFT16kHz8BitMono
 
                 Case 8000
-                    sapi_Rate = 4
+                    sapi_Rate = SAFT8kHz8BitMono
 
             End Select
         End If

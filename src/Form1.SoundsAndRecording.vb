@@ -764,8 +764,7 @@ Partial Public Class Form1
 
         SVresult = MessageBox.Show("名前を付けて保存します。保存ファイル名を入力して保存ください", "保存", MessageBoxButtons.OKCancel)
 
-        ' 2 is DialogResult.Cancel.
-        If SVresult = 2 Then
+        If SVresult = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 

@@ -152,8 +152,7 @@ Partial Public Class Form1
         MessageBox.Show("開いてあるフォルダーを閉じる場合がありますのでご注意ください。", "",
                              MessageBoxButtons.OKCancel)
 
-        ' 2 is DialogResult.Cancel.
-        If kensakuFL = 2 Then
+        If kensakuFL = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 
@@ -377,8 +376,7 @@ Partial Public Class Form1
         MessageBox.Show("チェックしてある文章以外をすべて削除します。よろしいでしょうか？" + vbCrLf + vbCrLf + "取り止め場合は「いいえ]ボタンを押す。", "",
                              MessageBoxButtons.YesNo)
 
-        ' 7 is DialogResult.No.
-        If finalDr = 7 Then
+        If finalDr = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
 
@@ -579,7 +577,7 @@ Partial Public Class Form1
             MessageBox.Show("録音音声を動画へ結合し、合成動画をディスクトップへ出力しますが、よろしいでしょうか？", "",
                              MessageBoxButtons.YesNo)
 
-            If finalDr = 7 Then
+            If finalDr = Windows.Forms.DialogResult.No Then
                 Exit Sub
             End If
             Try

@@ -71,7 +71,7 @@ Partial Public Class Form1
     Public bgmVol As Integer = 20
     Dim otoErr As Integer = 0
 
-    Public sapi_Rate As Int16 = 22            '再生レート
+    Public sapi_Rate As Int16 = SAFT22kHz16BitMono            '再生レート
     ''' <summary>
     ''' At these defaults (16 bit, 22,050 Hz, 1 channel), one second of PCM audio is 22050 × 2 × 1 =
     ''' 44,100 bytes.

@@ -61,12 +61,12 @@ Module Module1
     ''' These values are compared against Form1.sapi_Rate. Any other value leaves the file stream at
     ''' its default format.
     ''' </summary>
-    Private Const SAFT8kHz8BitMono As Integer = 4
-    Private Const SAFT8kHz16BitMono As Integer = 6
-    Private Const SAFT16kHz8BitMono As Integer = 16
-    Private Const SAFT16kHz16BitMono As Integer = 18
-    Private Const SAFT22kHz8BitMono As Integer = 20
-    Private Const SAFT22kHz16BitMono As Integer = 22
+    Friend Const SAFT8kHz8BitMono As Integer = 4
+    Friend Const SAFT8kHz16BitMono As Integer = 6
+    Friend Const SAFT16kHz8BitMono As Integer = 16
+    Friend Const SAFT16kHz16BitMono As Integer = 18
+    Friend Const SAFT22kHz8BitMono As Integer = 20
+    Friend Const SAFT22kHz16BitMono As Integer = 22
     Private Const SVSFPurgeBeforeSpeak As Integer = 2
 
     Public Sub sapi_end()
@@ -318,7 +318,7 @@ Module Module1
                 If Form1.stopFL = True Then
                     ' An empty Speak with the purge flag drops the queued speech, which stops
                     ' playback at once.
-                    sapi.Speak("", 2)
+                    sapi.Speak("", SVSFPurgeBeforeSpeak)
                     Exit Do
                 End If
             Loop While Not sapi.WaitUntilDone(10)
@@ -359,7 +359,7 @@ Module Module1
 
                 Application.DoEvents()
                 If Form1.stopFL = True Then
-                    sapi2.Speak("", 2)
+                    sapi2.Speak("", SVSFPurgeBeforeSpeak)
                     Exit Do
                 End If
             Loop While Not sapi2.WaitUntilDone(10)
