@@ -18,7 +18,7 @@ Partial Public Class Form1
         'Waveファイル作成
         Dim WavType As String
 
-        WavType = "set file time format milliseconds channels " & CStr(Channels) & " "
+        WavType = "set file time format milliseconds channels " & Channels & " "
         WavType = WavType & "samplespersec " & SampleRate & " "
         WavType = WavType & "bytespersec " & Bytepersec & " "
         WavType = WavType & "alignment " & Alignment & " "
@@ -216,7 +216,7 @@ Partial Public Class Form1
                 Next
                 ' The row number is shown here; its visibility blocks selection changes and
                 ' deletion until s_reset hides it.
-                Label17.Text = CInt(Gyoselected)
+                Label17.Text = Gyoselected
                 Label17.Visible = True
                 Label19.Visible = True
                 ' For sound and bgm entries, Button1 is enabled and Button2 stays disabled. Spoken
@@ -248,7 +248,7 @@ Partial Public Class Form1
                     End If
                 Next
 
-                Label17.Text = CInt(Gyoselected)
+                Label17.Text = Gyoselected
                 Label17.Visible = True
                 Label19.Visible = True
                 Button14.Enabled = False
@@ -309,7 +309,7 @@ Partial Public Class Form1
 
                 End If
 
-                Label17.Text = CInt(Gyoselected)
+                Label17.Text = Gyoselected
                 Label17.Visible = True
                 Label19.Visible = True
                 Button14.Enabled = False

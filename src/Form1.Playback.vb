@@ -622,7 +622,7 @@ L4:
 
             Label4.Text = CInt(AxWindowsMediaPlayer1.currentMedia.duration)
             Label5.Text = AxWindowsMediaPlayer1.currentMedia.durationString
-            stop_pos = CInt(Math.Floor(AxWindowsMediaPlayer1.Ctlcontrols.currentPosition))
+            stop_pos = Math.Floor(AxWindowsMediaPlayer1.Ctlcontrols.currentPosition)
 
             Label9.Text = stop_pos
             TextBox5.Text = stop_pos '挿入テキスト

@@ -186,24 +186,24 @@ Partial Public Class Form1
                     TextBox11.Text = ""
                     Exit Do
                 End If
-                TextBox8.Text = CStr(items(0))
+                TextBox8.Text = items(0)
             ElseIf iu >= 1 Then
 
                 ReDim Preserve sinDatas(10, UBound(sinDatas, 2) + 1)
-                sinDatas(0, UBound(sinDatas, 2)) = CStr(items(0))
-                sinDatas(1, UBound(sinDatas, 2)) = CStr(items(1))
-                sinDatas(2, UBound(sinDatas, 2)) = CStr(items(2))
+                sinDatas(0, UBound(sinDatas, 2)) = items(0)
+                sinDatas(1, UBound(sinDatas, 2)) = items(1)
+                sinDatas(2, UBound(sinDatas, 2)) = items(2)
                 items(3) = items(3).Replace("xcox", ",")   'sample追加
-                sinDatas(3, UBound(sinDatas, 2)) = CStr(items(3))
-                sinDatas(4, UBound(sinDatas, 2)) = CStr(items(4))
-                sinDatas(5, UBound(sinDatas, 2)) = CStr(items(5))
-                sinDatas(6, UBound(sinDatas, 2)) = CStr(items(6))
-                sinDatas(7, UBound(sinDatas, 2)) = CStr(items(7))
+                sinDatas(3, UBound(sinDatas, 2)) = items(3)
+                sinDatas(4, UBound(sinDatas, 2)) = items(4)
+                sinDatas(5, UBound(sinDatas, 2)) = items(5)
+                sinDatas(6, UBound(sinDatas, 2)) = items(6)
+                sinDatas(7, UBound(sinDatas, 2)) = items(7)
                 ' Rows with only eight fields still load. Indexes 9 and 10 then keep what ReDim
                 ' Preserve gave them, which is Nothing for a new row.
                 If UBound(items, 1) > 7 Then
-                    sinDatas(9, UBound(sinDatas, 2)) = CStr(items(8))
-                    sinDatas(10, UBound(sinDatas, 2)) = CStr(items(9))
+                    sinDatas(9, UBound(sinDatas, 2)) = items(8)
+                    sinDatas(10, UBound(sinDatas, 2)) = items(9)
 
                 End If
 
@@ -459,15 +459,15 @@ Partial Public Class Form1
                     ' Only fields 0 to 7 are taken from the sample, so indexes 9 and 10 stay
                     ' empty.
                     ReDim Preserve sinDatas(10, UBound(sinDatas, 2) + 1)
-                    sinDatas(0, UBound(sinDatas, 2)) = CStr(items(0))
-                    sinDatas(1, UBound(sinDatas, 2)) = CStr(items(1))
-                    sinDatas(2, UBound(sinDatas, 2)) = CStr(items(2))
+                    sinDatas(0, UBound(sinDatas, 2)) = items(0)
+                    sinDatas(1, UBound(sinDatas, 2)) = items(1)
+                    sinDatas(2, UBound(sinDatas, 2)) = items(2)
                     items(3) = items(3).Replace("cox", ",")    'sample追加
-                    sinDatas(3, UBound(sinDatas, 2)) = CStr(items(3))
-                    sinDatas(4, UBound(sinDatas, 2)) = CStr(items(4))
-                    sinDatas(5, UBound(sinDatas, 2)) = CStr(items(5))
-                    sinDatas(6, UBound(sinDatas, 2)) = CStr(items(6))
-                    sinDatas(7, UBound(sinDatas, 2)) = CStr(items(7))
+                    sinDatas(3, UBound(sinDatas, 2)) = items(3)
+                    sinDatas(4, UBound(sinDatas, 2)) = items(4)
+                    sinDatas(5, UBound(sinDatas, 2)) = items(5)
+                    sinDatas(6, UBound(sinDatas, 2)) = items(6)
+                    sinDatas(7, UBound(sinDatas, 2)) = items(7)
                 End If
                 iu += 1
 

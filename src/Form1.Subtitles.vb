@@ -197,43 +197,43 @@ Partial Public Class Form1
 
                     jiData(3, i) = CInt(jiData(3, i)) + jima
 
-                    jiData(5, i) = CInt(jima)
+                    jiData(5, i) = jima
 
                     ' The extension is also stored in sinDatas row 9, in the source column found
                     ' through jiData(1, i).
-                    sinDatas(9, CInt(jiData(1, i))) = CInt(jima)
+                    sinDatas(9, CInt(jiData(1, i))) = jima
 
                 ElseIf (sa >= jima - 1) AndAlso (jima - 1 > 0) Then
 
                     jiData(3, i) = CInt(jiData(3, i)) + jima - 1
 
-                    jiData(5, i) = CInt(jima - 1)
+                    jiData(5, i) = jima - 1
 
-                    sinDatas(9, CInt(jiData(1, i))) = CInt(jima - 1)
+                    sinDatas(9, CInt(jiData(1, i))) = jima - 1
 
                 ElseIf (sa >= jima - 2) AndAlso (jima - 2 > 0) Then
 
                     jiData(3, i) = CInt(jiData(3, i)) + jima - 2
 
-                    jiData(5, i) = CInt(jima - 2)
+                    jiData(5, i) = jima - 2
 
-                    sinDatas(9, CInt(jiData(1, i))) = CInt(jima - 2)
+                    sinDatas(9, CInt(jiData(1, i))) = jima - 2
 
                 ElseIf (sa >= jima - 3) AndAlso (jima - 3 > 0) Then
 
                     jiData(3, i) = CInt(jiData(3, i)) + jima - 3
 
-                    jiData(5, i) = CInt(jima - 3)
+                    jiData(5, i) = jima - 3
 
-                    sinDatas(9, CInt(jiData(1, i))) = CInt(jima - 3)
+                    sinDatas(9, CInt(jiData(1, i))) = jima - 3
 
                 ElseIf (sa >= jima - 4) AndAlso (jima - 4 > 0) Then
 
                     jiData(3, i) = CInt(jiData(3, i)) + jima - 4
 
-                    jiData(5, i) = CInt(jima - 4)
+                    jiData(5, i) = jima - 4
 
-                    sinDatas(9, CInt(jiData(1, i))) = CInt(jima - 4)
+                    sinDatas(9, CInt(jiData(1, i))) = jima - 4
 
                 End If
 
@@ -245,41 +245,41 @@ Partial Public Class Form1
 
                 jiData(3, UBound(jiData, 2)) = CInt(jiData(3, UBound(jiData, 2))) + jima
 
-                jiData(5, UBound(jiData, 2)) = CInt(jima)
+                jiData(5, UBound(jiData, 2)) = jima
 
-                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = CInt(jima)
+                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = jima
 
             ElseIf ((douga_Nagasa - CInt(jiData(3, UBound(jiData, 2)))) >= jima - 1) AndAlso (jima - 1 > 0) Then
 
                 jiData(3, UBound(jiData, 2)) = CInt(jiData(3, UBound(jiData, 2))) + jima - 1
 
-                jiData(5, UBound(jiData, 2)) = CInt(jima - 1)
+                jiData(5, UBound(jiData, 2)) = jima - 1
 
-                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = CInt(jima - 1)
+                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = jima - 1
 
             ElseIf ((douga_Nagasa - CInt(jiData(3, UBound(jiData, 2)))) >= jima - 2) AndAlso (jima - 2 > 0) Then
 
                 jiData(3, UBound(jiData, 2)) = CInt(jiData(3, UBound(jiData, 2))) + jima - 2
 
-                jiData(5, UBound(jiData, 2)) = CInt(jima - 2)
+                jiData(5, UBound(jiData, 2)) = jima - 2
 
-                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = CInt(jima - 2)
+                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = jima - 2
 
             ElseIf ((douga_Nagasa - CInt(jiData(3, UBound(jiData, 2)))) >= jima - 3) AndAlso (jima - 3 > 0) Then
 
                 jiData(3, UBound(jiData, 2)) = CInt(jiData(3, UBound(jiData, 2))) + jima - 3
 
-                jiData(5, UBound(jiData, 2)) = CInt(jima - 3)
+                jiData(5, UBound(jiData, 2)) = jima - 3
 
-                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = CInt(jima - 3)
+                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = jima - 3
 
             ElseIf ((douga_Nagasa - CInt(jiData(3, UBound(jiData, 2)))) >= jima - 4) AndAlso (jima - 4 > 0) Then
 
                 jiData(3, UBound(jiData, 2)) = CInt(jiData(3, UBound(jiData, 2))) + jima - 4
 
-                jiData(5, UBound(jiData, 2)) = CInt(jima - 4)
+                jiData(5, UBound(jiData, 2)) = jima - 4
 
-                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = CInt(jima - 4)
+                sinDatas(9, CInt(jiData(1, UBound(jiData, 2)))) = jima - 4
 
             End If
 
@@ -356,14 +356,14 @@ Partial Public Class Form1
         For i As Integer = 1 To UBound(jiData, 2)
 
             ' Times have whole-second precision, so 3725 seconds becomes 01:02:05,000.
-            hour = Convert.ToString(Format(CInt(jiData(2, i)) \ 3600, "00")) '時
-            minutes = Convert.ToString(Format((CInt(jiData(2, i)) Mod 3600) \ 60, "00")) '分
-            timeSeconds = Convert.ToString(Format((CInt(jiData(2, i)) Mod 3600) Mod 60, "00")) '秒
+            hour = Format(CInt(jiData(2, i)) \ 3600, "00") '時
+            minutes = Format((CInt(jiData(2, i)) Mod 3600) \ 60, "00") '分
+            timeSeconds = Format((CInt(jiData(2, i)) Mod 3600) Mod 60, "00") '秒
             sTime = hour & ":" & minutes & ":" & timeSeconds & ",000"
 
-            hourF = Convert.ToString(Format(CInt(jiData(3, i)) \ 3600, "00")) '時
-            minutesF = Convert.ToString(Format((CInt(jiData(3, i)) Mod 3600) \ 60, "00")) '分
-            timeSecondsF = Convert.ToString(Format((CInt(jiData(3, i)) Mod 3600) Mod 60, "00")) '秒
+            hourF = Format(CInt(jiData(3, i)) \ 3600, "00") '時
+            minutesF = Format((CInt(jiData(3, i)) Mod 3600) \ 60, "00") '分
+            timeSecondsF = Format((CInt(jiData(3, i)) Mod 3600) Mod 60, "00") '秒
 
             eTime = hourF & ":" & minutesF & ":" & timeSecondsF & ",000"
 
