@@ -83,7 +83,6 @@ Partial Public Class Form1
     End Sub
 
     Sub wago()
-        Dim ua As System.Drawing.Color
 
         ' Group 2 is marked by "外" in TextBox7, which is stored as the entry kind. Group 1 is
         ' marked by "0".
@@ -128,7 +127,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
-        Dim ua As System.Drawing.Color
 
         Try
             If GyoFlug = True Then Exit Sub
@@ -167,7 +165,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        Dim ua As System.Drawing.Color
 
         ' A playing video is stopped before the entry is loaded for editing.
         If douga_start_FL = True Then
@@ -341,7 +338,6 @@ Partial Public Class Form1
     End Sub
     Sub s_reset()
 
-        Dim ua As System.Drawing.Color
 
 
         If Gyoselected <> "" Then
@@ -378,7 +374,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Dim ua As System.Drawing.Color
 
         ' Label17 holds the row number of the entry open for editing, and its visibility acts as
         ' the edit-mode flag. Deleting while it is shown would shift the rows under that number.

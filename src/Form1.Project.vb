@@ -122,10 +122,8 @@ Partial Public Class Form1
             Label55.Text = "Open中"
             Label55.BackColor = System.Drawing.Color.Gold
             Label55.ForeColor = System.Drawing.Color.White
-            Dim myFile As String
-            myFile = OpenFileDialog1.FileName
 
-            s_Fileopen(myFile)  'txtのOpen
+            s_Fileopen(OpenFileDialog1.FileName)  'txtのOpen
             s_p1_set()
             PictureBox1.Refresh()
             Label55.Text = "操作OK"
@@ -152,28 +150,22 @@ Partial Public Class Form1
     Private Sub s_Fileopen(myFile As String)
 
         Dim items() As String
-        Dim myfile_set As String = myFile
         Dim sr As StreamReader = Nothing  'ファイル読込みに使用
         Dim iu As Integer = 0
-        Dim datan As String = ""
-        Dim buff As Boolean = False
-        Dim videoName As String
         Dim douga_ari As Boolean
 
         douga_yomikomi_nashi_FL = False
 
-        Dim i As Integer
         ' The table is reset to the empty state before rows are appended one at a time.
         ReDim sinDatas(10, 0)
 
-        sr = New StreamReader(myfile_set, System.Text.Encoding.GetEncoding("shift_jis"))
+        sr = New StreamReader(myFile, System.Text.Encoding.GetEncoding("shift_jis"))
 
         TextBox11.Text = Dir(myFile)
         ' This drops the extension for the project name, e.g. "demo.txt" becomes "demo". It
         ' assumes the name ends with ".txt".
         If TextBox11.Text.Contains(".txt") Then TextBox11.Text = TextBox11.Text.Substring(0, TextBox11.Text.Length - 4)
 
-        i = 1
         Do Until sr.EndOfStream   'ファイルの終わりを確認してからループから出る
 
             items = sr.ReadLine().Split(",")  'split文字列を分割
@@ -226,8 +218,8 @@ Partial Public Class Form1
         ' The narration rows stay loaded. Setting douga_yomikomi_nashi_FL here makes Button13
         ' refuse to play until a video is chosen.
         If douga_ari = False Then
-            videoName = MessageBox.Show("動画ファイルが見つかりません。移動や削除してないか確認ください" & ControlChars.CrLf &
-                                        "ﾌｧｲﾙ名称:" & TextBox8.Text, "注意", MessageBoxButtons.OK)
+            MessageBox.Show("動画ファイルが見つかりません。移動や削除してないか確認ください" & ControlChars.CrLf &
+                            "ﾌｧｲﾙ名称:" & TextBox8.Text, "注意", MessageBoxButtons.OK)
 
             TextBox8.Text = ""
             TextBox11.Text = ""
@@ -412,19 +404,14 @@ Partial Public Class Form1
         Dim sr As StreamReader  'ファイル読込みに使用
 
         Try
-            Dim myfile_set As String
-            myfile_set = myFile
             sr = Nothing
             Dim iu As Integer = 0
-            Dim datan As String = ""
-            Dim buff As Boolean = False
 
             dougaTime_FL = False
             douga_yomikomi_nashi_FL = False
 
-            Dim i As Integer
             ReDim sinDatas(10, 0)
-            sr = New StreamReader(myfile_set, System.Text.Encoding.GetEncoding("shift_jis"))
+            sr = New StreamReader(myFile, System.Text.Encoding.GetEncoding("shift_jis"))
 
             '注意　基本のtext取扱は「character」。一部「bite」指定で記載していたが半角文字処理で不具合。統一せず修正
             'http://dobon.net/vb/dotnet/file/readtextfile.html
@@ -432,7 +419,6 @@ Partial Public Class Form1
             TextBox11.Text = Dir(myFile)
             If TextBox11.Text.Contains(".txt") Then TextBox11.Text = TextBox11.Text.Substring(0, TextBox11.Text.Length - 4)
 
-            i = 1
             Do Until sr.EndOfStream   'ファイルの終わりを確認してからループから出る
 
                 items = sr.ReadLine().Split(",")  'split文字列を分割
@@ -483,10 +469,9 @@ Partial Public Class Form1
             S_P2_SET()
 
             Dim douga_ari As Boolean
-            Dim youHanna As String
             douga_ari = File.Exists(myHolderPath & "\data\sample\sample.mp4")
             If douga_ari = False Then
-                youHanna = MessageBox.Show("動画ファイルが見つかりません。移動や削除してないか確認ください" & ControlChars.CrLf &
+                MessageBox.Show("動画ファイルが見つかりません。移動や削除してないか確認ください" & ControlChars.CrLf &
                 "ﾌｧｲﾙ名称:" & TextBox8.Text, "注意", MessageBoxButtons.OK)
 
                 TextBox8.Text = ""

@@ -14,7 +14,6 @@ Partial Public Class Form1
 
         Dim ATmp As Long
         Dim ans As Long
-        Dim nen1 As Color
         Dim sinDataN As Short
 
         If Label31.Text = "" Then
@@ -205,24 +204,6 @@ Partial Public Class Form1
                 sinDatas(7, UBound(sinDatas, 2)) = ""
 
             End If
-
-            Dim bgm_Fl As Boolean
-            Dim organ_fl As Boolean
-            Dim o_volume As Single
-            bgm_Fl = False
-            organ_fl = False
-            o_volume = 0
-
-            If sinDatas(2, UBound(sinDatas, 2)) = "bgm" Or
-            sinDatas(2, UBound(sinDatas, 2)) = "stop" Then
-                bgm_Fl = True
-            ElseIf sinDatas(2, UBound(sinDatas, 2)) = "音" Then
-
-                organ_fl = True
-                o_volume = CSng(Label2.Text)
-
-            End If
-
 
             dataSaveFlug = True
 
@@ -696,7 +677,6 @@ Partial Public Class Form1
     Private Sub 新規作成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 新規作成ToolStripMenuItem.Click
         '新規作成
         Dim result As DialogResult
-        Dim nen1 As Color
 
         ' A new project is refused while the main video is playing.
         If AxWindowsMediaPlayer1.playState = WMPLib.WMPPlayState.wmppsPlaying Then

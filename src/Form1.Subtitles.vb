@@ -120,7 +120,6 @@ Partial Public Class Form1
 
         Dim jikazu As Integer = 0
         Dim jima As Short
-        Dim df_jimakuNagasa As Integer = 0
         For i As Integer = 0 To UBound(sinDatas, 2)
 
             If sinDatas(2, i) = "0" Or sinDatas(2, i) = "外" Then
@@ -133,17 +132,14 @@ Partial Public Class Form1
 
                 jiData(0, jikazu) = jikazu
 
-                ' df_jimakuNagasa rises on every pass, so it equals i, the sinDatas column this
-                ' line came from.
-                jiData(1, jikazu) = df_jimakuNagasa
+                ' The sinDatas column this line came from.
+                jiData(1, jikazu) = i
 
                 jiData(2, jikazu) = Math.Floor(CType(sinDatas(0, i), Single))
 
                 ' The end time is floor(start) plus floor(length). For example, start 12.7 and
                 ' length 3.4 give 12 to 15.
-                Dim KATI As Integer = CInt(Math.Floor(CType(sinDatas(0, i), Single)) + Math.Floor(CType(sinDatas(1, i), Single)))
-
-                jiData(3, jikazu) = KATI
+                jiData(3, jikazu) = CInt(Math.Floor(CType(sinDatas(0, i), Single)) + Math.Floor(CType(sinDatas(1, i), Single)))
 
                 ' A reset reloads the narration text and clears every stored edit in row 10.
                 If newFL = True Then
@@ -170,8 +166,6 @@ Partial Public Class Form1
                 End If
 
             End If
-
-            df_jimakuNagasa += 1
 
         Next i
 
