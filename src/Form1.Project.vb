@@ -10,15 +10,15 @@ Partial Public Class Form1
     Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
         Dim myfilename As String = ""
         Dim existsFile As Boolean = File.Exists(myHolderPath & "\保存\" & TextBox11.Text & ".txt")
-        Dim youHanna As String
+        Dim answer As String
         Dim yesOrNo As String
         If existsFile Then
             ' DialogResult values equal vbOK and vbCancel (1 and 2), so comparing them after
             ' conversion to String still works.
-            youHanna = MessageBox.Show("上書き保存しますか？" & ControlChars.CrLf &
+            answer = MessageBox.Show("上書き保存しますか？" & ControlChars.CrLf &
                                     "ファイル名称：" & TextBox11.Text, "保存", MessageBoxButtons.OKCancel)
 
-            If youHanna = vbCancel Then Exit Sub
+            If answer = vbCancel Then Exit Sub
             myfilename = myHolderPath & "\保存\" & TextBox11.Text & ".txt"
         ElseIf Not existsFile Or TextBox11.Text = "" Then
             yesOrNo = MessageBox.Show("新規保存となります。保存ファイル名を確認（入力）して保存ください", "保存", MessageBoxButtons.OKCancel)
@@ -97,11 +97,11 @@ Partial Public Class Form1
     End Sub
     Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
         Dim Res As DialogResult
-        Dim errorm As String
+        Dim answer As String
 
         If dataSaveFlug = True Then
-            errorm = MessageBox.Show("作成データが破棄されますがよろしいでしょうか？ ", "注意", MessageBoxButtons.OKCancel)
-            If errorm = vbCancel Then Exit Sub
+            answer = MessageBox.Show("作成データが破棄されますがよろしいでしょうか？ ", "注意", MessageBoxButtons.OKCancel)
+            If answer = vbCancel Then Exit Sub
         End If
 
         jihen = False
@@ -272,7 +272,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
-        Dim youHanna As String
+        Dim message As String
         Dim dirAri As Boolean
         Dim res As DialogResult
         ' rokuon_Naka_FL is set just before recording starts, so a second click cannot start
@@ -295,13 +295,13 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        youHanna = ""
+        message = ""
 
-        youHanna = "録音を開始しますがよろしいでしょうか？" & ControlChars.CrLf &
+        message = "録音を開始しますがよろしいでしょうか？" & ControlChars.CrLf &
                     "本アプリと同一の録音フォルダに出力されます。" & ControlChars.CrLf &
                     "出力名称：" & TextBox9.Text
 
-        res = MessageBox.Show(youHanna, "", MessageBoxButtons.YesNo)
+        res = MessageBox.Show(message, "", MessageBoxButtons.YesNo)
         If res = DialogResult.No Then Exit Sub
 
         dirAri = System.IO.Directory.Exists(myHolderPath & "\録音\" & TextBox9.Text)
@@ -680,7 +680,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ListView6_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView6.SelectedIndexChanged
-        Dim Flg As Short = 0    '行数とカウント条件となる行数を比較
+        Dim ichi As Short = 0    '行数とカウント条件となる行数を比較
 
         For i = 0 To ListView6.SelectedItems.Count - 1
             mykoe_kubun = ListView6.SelectedItems(i).Text
@@ -695,15 +695,15 @@ Partial Public Class Form1
                 sapi_set(sapi_koe_Name)
             End If
 
-            ' Only the first selected row counts. With nothing selected, as after a deselect, Flg
+            ' Only the first selected row counts. With nothing selected, as after a deselect, ichi
             ' stays 0 and the first row is marked.
-            Flg = ListView6.SelectedIndices(0)
+            ichi = ListView6.SelectedIndices(0)
 
         Next
 
         'リストカウント
         For j As Short = 0 To ListView6.Items.Count - 1
-            If Flg = j Then
+            If ichi = j Then
                 ListView6.Items(j).Checked = True
                 ListView6.Items(j).BackColor = System.Drawing.Color.RoyalBlue
                 ListView6.Items(j).ForeColor = System.Drawing.Color.White
@@ -718,7 +718,7 @@ Partial Public Class Form1
 
     Private Sub ListView7_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView7.SelectedIndexChanged
 
-        Dim Flg As Short = 0    '行数とカウント条件となる行数を比較
+        Dim ichi As Short = 0    '行数とカウント条件となる行数を比較
 
         For i = 0 To ListView7.SelectedItems.Count - 1
             mykoe_kubun_eng = ListView7.SelectedItems(i).Text
@@ -735,13 +735,13 @@ Partial Public Class Form1
                 sapi_set_eng(sapi_koe_Name_eng)
             End If
 
-            Flg = ListView7.SelectedIndices(0)
+            ichi = ListView7.SelectedIndices(0)
 
         Next
 
         'リストカウント
         For j As Short = 0 To ListView7.Items.Count - 1
-            If Flg = j Then
+            If ichi = j Then
                 ListView7.Items(j).Checked = True
                 ListView7.Items(j).BackColor = System.Drawing.Color.RoyalBlue
                 ListView7.Items(j).ForeColor = System.Drawing.Color.White

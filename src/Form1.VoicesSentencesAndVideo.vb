@@ -148,11 +148,11 @@ Partial Public Class Form1
             End If
         End If
 
-        Dim kensakuFL As Long =
+        Dim answer As Long =
         MessageBox.Show("開いてあるフォルダーを閉じる場合がありますのでご注意ください。", "",
                              MessageBoxButtons.OKCancel)
 
-        If kensakuFL = Windows.Forms.DialogResult.Cancel Then
+        If answer = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 
@@ -394,25 +394,25 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub s_copyData()
         Dim FileW As String = myHolderPath + "\data\tmp\copydata.txt"
-        Dim ook As System.IO.StreamReader = Nothing
+        Dim sr As System.IO.StreamReader = Nothing
         Dim x As Integer
         Dim arrOut() As String
 
         x = 0
         ' The file is read as Shift_JIS to match the encoding s_copyshunou writes.
-        ook = New System.IO.StreamReader(FileW, System.Text.Encoding.GetEncoding("shift_jis"))
-        Do While ook.EndOfStream = False
+        sr = New System.IO.StreamReader(FileW, System.Text.Encoding.GetEncoding("shift_jis"))
+        Do While sr.EndOfStream = False
 
-            Dim out As String = ook.ReadLine
+            Dim out As String = sr.ReadLine
 
             arrOut = out.Split(vbCr)
 
 
             If arrOut(0) = "" Then
             Else
-                Dim wkFisrt As String = If(arrOut(0).Length >= 2, arrOut(0).Substring(0, 2), arrOut(0))
+                Dim wkFirst As String = If(arrOut(0).Length >= 2, arrOut(0).Substring(0, 2), arrOut(0))
 
-                If wkFisrt = "##" Then
+                If wkFirst = "##" Then
                     arrOut(0) = arrOut(0).Substring(2)
                     ListView2.Items.Add(arrOut(0))
                     ' x counts only the items added here, so Items(x) is the item just added only
@@ -426,9 +426,9 @@ Partial Public Class Form1
             End If
         Loop
 
-        If ook IsNot Nothing Then
-            ook.Close()
-            ook.Dispose()
+        If sr IsNot Nothing Then
+            sr.Close()
+            sr.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -438,10 +438,10 @@ Partial Public Class Form1
     Private Sub s_copyshunou()
         Try
 
-            Dim ook As System.IO.StreamWriter = Nothing
+            Dim writingFile As System.IO.StreamWriter = Nothing
             Dim i As Int16
             Dim dt As String = ""
-            ook = New System.IO.StreamWriter(myHolderPath & "\data\tmp\copydata.txt", False, System.Text.Encoding.GetEncoding("shift_jis"))
+            writingFile = New System.IO.StreamWriter(myHolderPath & "\data\tmp\copydata.txt", False, System.Text.Encoding.GetEncoding("shift_jis"))
 
             For i = 0 To ListView2.Items.Count - 1
                 If ListView2.Items(i).Checked = True Then
@@ -451,10 +451,10 @@ Partial Public Class Form1
                 End If
             Next
 
-            ook.Write(dt)
-            If ook IsNot Nothing Then
-                ook.Close()
-                ook.Dispose()
+            writingFile.Write(dt)
+            If writingFile IsNot Nothing Then
+                writingFile.Close()
+                writingFile.Dispose()
             End If
 
         Catch ex As Exception
@@ -465,18 +465,18 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ListView2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListView2.SelectedIndexChanged
-        Dim kensuu As String = ""
+        Dim sentence As String = ""
 
         ' A change that leaves nothing selected still fires this event. In that case nothing is
         ' appended.
         If ListView2.SelectedItems.Count > 0 Then
-            kensuu = ListView2.SelectedItems(0).Text
+            sentence = ListView2.SelectedItems(0).Text
 
         End If
 
         ' The selected sentence is appended, not substituted, so clicking through the list builds
         ' up TextBox1.
-        TextBox1.Text = TextBox1.Text + kensuu
+        TextBox1.Text = TextBox1.Text + sentence
 
         TextBox1.Text = TextBox1.Text.Replace(vbLf, "")
         ' The clipboard is emptied each time so that Button16 does not re-import the same text.

@@ -111,11 +111,11 @@ Module Module1
         qq = Form1.ListView6.Items.Count
         Dim f As Short = qq
         Dim name1 As String
-        Dim taion6 As Object
+        Dim token As Object
         '話者の種類表示
-        For Each taion6 In cat.EnumerateTokens()
+        For Each token In cat.EnumerateTokens()
             Dim l() As String
-            name1 = taion6.GetDescription()
+            name1 = token.GetDescription()
 
             ' Each matching description needs a "-", because l(1) is read. A description without
             ' one throws.
@@ -125,7 +125,7 @@ Module Module1
                 ' "2" tags OneCore rows, which sets them apart from the "0" rows added by
                 ' s_Koechange.
                 Form1.ListView6.Items.Add("2")
-                Form1.ListView6.Items(qq).SubItems.Add(taion6.GetAttribute("Name"))
+                Form1.ListView6.Items(qq).SubItems.Add(token.GetAttribute("Name"))
                 Form1.ListView6.Items(qq).SubItems.Add(l(1))
                 qq += 1
             End If
@@ -145,11 +145,11 @@ Module Module1
         qq = Form1.ListView7.Items.Count
         Dim f As Integer = qq
         Dim name1 As String
-        Dim taion6 As Object
+        Dim token As Object
         '話者の種類表示
-        For Each taion6 In cat2.EnumerateTokens()
+        For Each token In cat2.EnumerateTokens()
             Dim l() As String
-            name1 = taion6.GetDescription()
+            name1 = token.GetDescription()
             ' Every description that is not Japanese is accepted, whatever its language.
             If Not (name1.Contains("Japanese") Or name1.Contains("Japan") Or name1.Contains("Zira") Or name1.Contains("David")) Then
                 l = Split(name1, "-")
@@ -157,7 +157,7 @@ Module Module1
                 ' "4" tags OneCore rows, which sets them apart from the "外" rows added by
                 ' s_Koechange_Eng.
                 Form1.ListView7.Items.Add("4")
-                Form1.ListView7.Items(qq).SubItems.Add(taion6.GetAttribute("Name"))
+                Form1.ListView7.Items(qq).SubItems.Add(token.GetAttribute("Name"))
                 Form1.ListView7.Items(qq).SubItems.Add(l(1))
                 qq += 1
             End If
@@ -173,11 +173,11 @@ Module Module1
     ''' </summary>
     Public Sub sapi_set(ByVal tokenname As String)
         Thread.Sleep(100)
-        Dim taion As Object
+        Dim token As Object
         '選択
-        For Each taion In cat.EnumerateTokens()
-            If taion.GetAttribute("Name") = tokenname Then
-                sapi.Voice = taion
+        For Each token In cat.EnumerateTokens()
+            If token.GetAttribute("Name") = tokenname Then
+                sapi.Voice = token
                 sapi_koe_Name = tokenname
                 Exit For
             End If
@@ -185,11 +185,11 @@ Module Module1
 
     End Sub
     Public Sub sapi_set_eng(ByVal tokenname As String)
-        Dim taion As Object
+        Dim token As Object
         '選択
-        For Each taion In cat2.EnumerateTokens()
-            If taion.GetAttribute("Name") = tokenname Then
-                sapi2.Voice = taion
+        For Each token In cat2.EnumerateTokens()
+            If token.GetAttribute("Name") = tokenname Then
+                sapi2.Voice = token
                 sapi_koe_Name_eng = tokenname
                 Exit For
             End If
@@ -198,11 +198,11 @@ Module Module1
     End Sub
     Public Sub sapi_set_wav(ByVal tokenname As String)
         Thread.Sleep(100)
-        Dim taion As Object
+        Dim token As Object
         '選択
-        For Each taion In cat3.EnumerateTokens()
-            If taion.GetAttribute("Name") = tokenname Then
-                sapi3.Voice = taion
+        For Each token In cat3.EnumerateTokens()
+            If token.GetAttribute("Name") = tokenname Then
+                sapi3.Voice = token
                 sapi_wav_Name = tokenname
                 Exit For
             End If

@@ -21,7 +21,7 @@ Module Module2
         Dim tmp1 As String
         Dim stmp As String
         Dim sstate As String
-        Dim Fileifo As String
+        Dim mode As String
 
         Try
             h_Naka = True
@@ -40,18 +40,18 @@ Module Module2
             sstate = New String(Microsoft.VisualBasic.Chr(0), 255)
             tmp1 = "status MySound mode"
             rv = mciSendString(tmp1, sstate, Len(sstate), 0)
-            Fileifo = Replace(sstate, Chr(0), "")
+            mode = Replace(sstate, Chr(0), "")
             Threading.Thread.Sleep(100)
             Call s_oto_Nagasa(n)
 
             ' Polls the mode every 100 ms and lets UI messages run in between so the form stays
             ' responsive; an empty mode also ends the loop.
-            Do While Fileifo <> "stopped" And Fileifo <> ""
+            Do While mode <> "stopped" And mode <> ""
                 System.Threading.Thread.Sleep(100)
                 Application.DoEvents()
                 tmp1 = "status MySound mode"
                 rv = mciSendString(tmp1, sstate, Len(sstate), 0)
-                Fileifo = Replace(sstate, Chr(0), "")
+                mode = Replace(sstate, Chr(0), "")
                 ' The stop flag breaks playback only when n is above zero; otherwise the clip
                 ' plays to the end.
                 If Form1.stopFL = True And n > 0 Then
@@ -118,14 +118,14 @@ Module Module2
         Dim tmp1 As String
         Dim rv As Integer
         Dim sstate As String
-        Dim Fileifo As String
+        Dim mode As String
 
         sstate = New String(Microsoft.VisualBasic.Chr(0), 255)
         tmp1 = "status MySound mode"
         rv = mciSendString(tmp1, sstate, Len(sstate), 0)
-        Fileifo = Replace(sstate, Chr(0), "")
+        mode = Replace(sstate, Chr(0), "")
 
-        MsgBox(Fileifo)
+        MsgBox(mode)
 
     End Sub
 
