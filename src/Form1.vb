@@ -58,10 +58,7 @@ Partial Public Class Form1
     Dim hya_modoshi As Boolean = False
     Dim hya_okuri As Boolean = False
     Dim hya_matubi As Boolean = False
-    ''' <summary>
-    ''' Declared without As, so this field is typed Object and holds a boxed Boolean.
-    ''' </summary>
-    Dim douga_yomikomi_nashi_FL = False
+    Dim douga_yomikomi_nashi_FL As Boolean = False
     Dim rokuon_Naka_FL As Boolean = False
     Public douga_Nagasa As Integer = 120
     Dim dougaTime_FL As Boolean = False
