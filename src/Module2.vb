@@ -30,7 +30,7 @@ Module Module2
 
             tmp1 = String.Format("open ""{0}"" alias MySound type mpegvideo", stmp)
             rv = mciSendString(tmp1, "", 0, 0)
-            tmp1 = "setaudio MySound Volume to 1000"
+            tmp1 = "setaudio MySound Volume to " & iVol2
             rv = mciSendString(tmp1, "", 0, 0)
             tmp1 = "play MySound"
             rv = mciSendString(tmp1, "", 0, 0)
