@@ -12,7 +12,7 @@ Partial Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         'テキスト編集クリック
 
-        Dim ATmp As Long
+        Dim overlapAnswer As Long
         Dim ans As Long
         Dim sinDataN As Short
 
@@ -152,15 +152,15 @@ Partial Public Class Form1
                     flt = flt1 Or flt2
                     If flt <> 0 Then
                         If sinDatas(2, sinDataN) = "音" Then
-                            ATmp = MessageBox.Show("登録済み外部音とダブル可能性があります。中止しますがよろしいでしょうか？  このまま登録する場合は「いいえ」を押してください", "注意", MessageBoxButtons.YesNo)
+                            overlapAnswer = MessageBox.Show("登録済み外部音とダブル可能性があります。中止しますがよろしいでしょうか？  このまま登録する場合は「いいえ」を押してください", "注意", MessageBoxButtons.YesNo)
 
                         ElseIf sinDatas(2, sinDataN) = "bgm" Then
-                            ATmp = MessageBox.Show("登録済みＢＧＭとダブル可能性があります。中止しますがよろしいでしょうか？ このまま登録する場合は「いいえ」を押してください", "注意", MessageBoxButtons.YesNo)
+                            overlapAnswer = MessageBox.Show("登録済みＢＧＭとダブル可能性があります。中止しますがよろしいでしょうか？ このまま登録する場合は「いいえ」を押してください", "注意", MessageBoxButtons.YesNo)
 
                         End If
                         ' "Yes" cancels the add. "No" keeps going, and the loop may ask again for
                         ' each further overlapping entry.
-                        If ATmp = vbYes Then
+                        If overlapAnswer = vbYes Then
                             Exit Sub
                         End If
                     End If
